@@ -368,7 +368,7 @@ Public Class ctlImgSelect
     ''' <value>選択状態情報</value>
     ''' <returns>選択状態情報</returns>
     ''' <remarks></remarks>
-    Public Property Selected(ByVal intID As Integer) As Boolean
+    Default Public Property Selected(ByVal intID As Integer) As Boolean
         Get
             ' An ID that is not in the list reads as not selected.
             Dim blnSelect As Boolean = False
@@ -1521,6 +1521,48 @@ Public Class ctlImgSelect
 
         Catch ex As Exception
             Throw New ApplicationException(clsCommon.GetMessage("[JSS_E001L15]ポイント削除処理失敗"), ex)
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' ポイント追加
+    ''' </summary>
+    ''' <param name="intPointX">追加ポイントX座標</param>
+    ''' <param name="intPointY">追加ポイントY座標</param>
+    ''' <remarks>
+    ''' Adds a point at (X, Y) to the edited polygon, in the edge that passes within 4 pixels of it,
+    ''' and makes it the edited point. Returns False, adding nothing, for a rectangle or when no
+    ''' edge of the edited area is that near.
+    ''' </remarks>
+    Public Function AddPoint(ByVal intPointX As Integer, ByVal intPointY As Integer) As Boolean
+
+        Try
+
+            If Me.m_intSelMode <> SelectModeType.Polygon Or Me.m_intEditAreaIndex < 0 Then
+                Return False
+            End If
+
+            Dim objArea As clsPointItem = Me.m_objSelPoints(Me.m_intEditAreaIndex)
+
+            ' SearchNearPoint returns i for the edge from point i-1 to point i, and the point count
+            ' for the closing edge, so inserting there puts the point between the edge's ends.
+            Dim intInsertIndex As Integer = Me.SearchNearPoint(intPointX, intPointY, objArea.Points.ToArray())
+
+            If intInsertIndex < 0 Then
+                Return False
+            End If
+
+            objArea.Points.Insert(intInsertIndex, New Point(intPointX, intPointY))
+
+            Me.m_intEditPointIndex = intInsertIndex
+            Me.m_ptEditPoint = objArea.Points(intInsertIndex)
+            Me.m_blnChangePoint = True
+
+            Return True
+
+        Catch ex As Exception
+            Throw New ApplicationException(clsCommon.GetMessage("[JSS_E001L16]ポイント追加処理失敗"), ex)
         End Try
 
     End Function

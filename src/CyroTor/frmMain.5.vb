@@ -280,9 +280,9 @@ Partial Public Class frmMain
                     ' follows the toolbar: AddPoint, DelPoint, otherwise MovePoint.
                     Me.btnImgAddPoint.Enabled = True
                     Me.btnImgDelPoint.Enabled = True
-                    If Me.btnImgAdd.Checked Then
+                    If Me.btnImgAddPoint.Checked Then
                         ctlImage.EditMode = ctlImgSelect.EditModeType.AddPoint
-                    ElseIf Me.btnImgDel.Checked Then
+                    ElseIf Me.btnImgDelPoint.Checked Then
                         ctlImage.EditMode = ctlImgSelect.EditModeType.DelPoint
                     Else
                         ctlImage.EditMode = ctlImgSelect.EditModeType.MovePoint
