@@ -1,0 +1,115 @@
+''' <summary>The monitor's jobs on a style written by the project's own file manager.</summary>
+Public Class MonitorTest
+
+    Private m_strStyle As String
+
+    ''' <summary>The monitor on a style whose counter has one frame a weekday, set up as the start does.</summary>
+    Private Function OpenMonitor(Optional ByVal blnTrayIcon As Boolean = False) As frmMonitor
+        Dim strFolder As String = NewFolder()
+        m_strStyle = Path.Combine(strFolder, "week.jss")
+        Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.DATE_WEEK, WeekColors)
+        objProject.StyleInfo.ShowTaskTrayIcon = blnTrayIcon
+        SaveStyle(objProject, m_strStyle)
+
+        Dim frm As New frmMonitor
+        Using objFileMng As New clsFileManager
+            objFileMng.ReadStyleFile(m_strStyle)
+            frm.StyleFileName = m_strStyle
+            frm.StyleInfo = objFileMng.StyleInfo
+            frm.Resource = objFileMng.Resource
+        End Using
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Private ReadOnly WeekColors() As Color = {Color.Red, Color.Orange, Color.Yellow, Color.Lime, Color.Cyan, Color.Blue, Color.Purple}
+
+    <Fact>
+    Public Sub TheCounterShowsTodaysFrameWithinSeconds()
+        Dim frm As frmMonitor = OpenMonitor()
+        Dim bmpDraw As Bitmap = CType(Field(frm, "m_bmpDraw"), Bitmap)
+        Dim intExpected As Integer = WeekColors(Now.DayOfWeek).ToArgb
+        Dim dtmEnd As DateTime = Now.AddSeconds(5)
+        Do While bmpDraw.GetPixel(15, 10).ToArgb <> intExpected And Now < dtmEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.Equal(intExpected, bmpDraw.GetPixel(15, 10).ToArgb)
+        Assert.Equal(Color.White.ToArgb, bmpDraw.GetPixel(2, 2).ToArgb)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ItIsDraggedTippedKeptOnTopAndClosed()
+        Dim frm As frmMonitor = OpenMonitor(True)
+        Assert.True(frm.NotifyIcon.Visible)
+        Assert.NotNull(frm.NotifyIcon.Icon)
+
+        Raise(frm, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 12, 8, 0))
+        Assert.True(frm.lblToolTip.Visible)
+        Assert.Equal("Counter", frm.lblToolTip.Text)
+        Raise(frm, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 35, 18, 0))
+        Assert.False(frm.lblToolTip.Visible)
+
+        Dim intLeft As Integer = frm.Left
+        Raise(frm, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Raise(frm, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 12, 2, 0))
+        Raise(frm, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 12, 2, 0))
+        Assert.Equal(intLeft + 10, frm.Left)
+
+        frm.mnuTopMost.PerformClick()
+        Assert.True(frm.TopMost)
+        frm.mnuTopMost.PerformClick()
+        Assert.False(frm.TopMost)
+
+        frm.mnuClose.PerformClick()
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreAppliedAndSavedToTheStyle()
+        Dim frm As frmMonitor = OpenMonitor()
+        Dim blnTypeLocked As Boolean
+        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
+                                                   If TypeOf dlg Is BriviRen.dlgSetting Then
+                                                       Dim dlgSet As BriviRen.dlgSetting = CType(dlg, BriviRen.dlgSetting)
+                                                       dlgSet.updFrameNumber.Value = 5
+                                                       dlgSet.lstCounter.Items(0).Selected = True
+                                                       dlgSet.btnEdit.PerformClick()
+                                                       dlgSet.OK_Button.PerformClick()
+                                                   Else
+                                                       Dim dlgCnt As dlgCounter = CType(dlg, dlgCounter)
+                                                       blnTypeLocked = Not dlgCnt.cboType.Enabled
+                                                       dlgCnt.txtCounterName.Text = "Weekday"
+                                                       dlgCnt.OK_Button.PerformClick()
+                                                   End If
+                                               End Sub)
+            frm.mnuSetting.PerformClick()
+        End Using
+        Assert.True(blnTypeLocked)
+        Assert.Equal(5, frm.StyleInfo.FrameNumber)
+        Assert.Equal(200, frm.tmrDraw.Interval)
+        Using objFileMng As New clsFileManager
+            objFileMng.ReadStyleFile(m_strStyle)
+            Assert.Equal(5, objFileMng.StyleInfo.FrameNumber)
+            Assert.Equal("Weekday", objFileMng.StyleInfo.CounterInfo(0).CounterName)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub VersionInformationShows()
+        Dim frm As frmMonitor = OpenMonitor()
+        Dim blnShown As Boolean
+        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
+                                                   blnShown = TypeOf dlg Is VersionInfo
+                                                   dlg.Close()
+                                               End Sub)
+            frm.mnuVersion.PerformClick()
+        End Using
+        Assert.True(blnShown)
+        frm.Close()
+    End Sub
+
+End Class
