@@ -41,6 +41,31 @@ Public Class MonitorTest
     End Sub
 
     <Fact>
+    Public Sub ATextCounterIsDrawnAsText()
+        Dim strFolder As String = NewFolder()
+        Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.TEXT_FIXED, Color.White)
+        objProject.StyleInfo.CounterInfo(0).Text = "W"
+        SaveStyle(objProject, Path.Combine(strFolder, "text.jss"))
+        Dim frm As New frmMonitor
+        Using objFileMng As New clsFileManager
+            objFileMng.ReadStyleFile(Path.Combine(strFolder, "text.jss"))
+            frm.StyleInfo = objFileMng.StyleInfo
+            frm.Resource = objFileMng.Resource
+        End Using
+        frm.Show()
+
+        Dim bmpDraw As Bitmap = CType(Field(frm, "m_bmpDraw"), Bitmap)
+        Dim fncInked As Func(Of Boolean) = Function() Enumerable.Range(10, 10).Any(Function(x) Enumerable.Range(5, 10).Any(Function(y) bmpDraw.GetPixel(x, y).ToArgb <> Color.White.ToArgb))
+        Dim dtmEnd As DateTime = Now.AddSeconds(5)
+        Do Until fncInked() Or Now > dtmEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(fncInked())
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub ItIsDraggedTippedKeptOnTopAndClosed()
         Dim frm As frmMonitor = OpenMonitor(True)
         Assert.True(frm.NotifyIcon.Visible)

@@ -1559,6 +1559,9 @@ Public Class frmMonitor
                                     DrawText(objGraphics, m_objStyleInfo.CounterInfo(intCounter), Fix(m_objCounterValue(intCounter).dblDisplayValue))
                                     blnChangeFlag = True
                                 End If
+                            Else
+                                ' The full redraw below draws the text too.
+                                blnChangeFlag = True
                             End If
                         Else
                             ' 描画する画像番号を求める
