@@ -77,6 +77,11 @@ Public Class MonitorTest
         Raise(frm, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 35, 18, 0))
         Assert.False(frm.lblToolTip.Visible)
 
+        ' The wheel swings the counter under the cursor to 100 (down) or 0 (up).
+        Raise(frm, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 12, 8, -120))
+        Dim objValue As Object = CType(Field(frm, "m_objCounterValue"), Array).GetValue(0)
+        Assert.Equal(100.0, CDbl(objValue.GetType.GetField("dblCurrentValue").GetValue(objValue)))
+
         Dim intLeft As Integer = frm.Left
         Raise(frm, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
         Raise(frm, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 12, 2, 0))
@@ -120,6 +125,34 @@ Public Class MonitorTest
             Assert.Equal(5, objFileMng.StyleInfo.FrameNumber)
             Assert.Equal("Weekday", objFileMng.StyleInfo.CounterInfo(0).CounterName)
         End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SettingsReadAnotherStyleFile()
+        Dim strFolder As String = NewFolder()
+        Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.CPU_NOW, Color.Red)
+        objProject.StyleInfo.MonitorName = "Other"
+        objProject.StyleInfo.ImageSize = New Size(30, 20)
+        Dim strOther As String = Path.Combine(strFolder, "other.jss")
+        SaveStyle(objProject, strOther)
+
+        Dim frm As frmMonitor = OpenMonitor()
+        Dim dlgSet As BriviRen.dlgSetting = Nothing
+        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
+                                                   If TypeOf dlg Is BriviRen.dlgSetting Then
+                                                       dlgSet = CType(dlg, BriviRen.dlgSetting)
+                                                       dlgSet.btnReadStyle.PerformClick()
+                                                       dlgSet.OK_Button.PerformClick()
+                                                   Else
+                                                       AnswerFileDialog(dlgSet.dlgOpen, strOther)
+                                                   End If
+                                               End Sub)
+            frm.mnuSetting.PerformClick()
+        End Using
+        Assert.Equal(strOther, frm.StyleFileName)
+        Assert.Equal("Other", frm.Text)
+        Assert.Equal(New Size(30, 20), CType(Field(frm, "m_bmpDraw"), Bitmap).Size)
         frm.Close()
     End Sub
 
