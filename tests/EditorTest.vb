@@ -207,6 +207,9 @@ Public Class EditorTest
         Raise(frm.ctlImage, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 40, 10, 0))
         Raise(frm.ctlImage, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 40, 10, 0))
         Assert.Equal(4, objCounter.ClipBasePoints.Count)
+        ' Redrawing the areas keeps the mode the point toggles set.
+        frm.btnCntAdd.PerformClick()
+        Assert.Equal(ctlImgSelect.EditModeType.DelPoint, frm.ctlImage.EditMode)
         CloseWithoutSaving(frm)
     End Sub
 
