@@ -23,16 +23,21 @@ Public Class clsMonitorResource
     ''' </summary>
     Public Sub New(ByVal objStyleInfo As clsStyleInfo, ByVal lstImageGroup As List(Of clsImageGropuItem))
         m_bmpBase = LoadImage(lstImageGroup(0).ImageList(0).FilePath)
-        For Each objCounter As clsCounterInfoItem In objStyleInfo.CounterInfo
-            m_lstBlank.Add(CutImage(m_bmpBase, objCounter.ClipBaseRect, objCounter.ClipBasePoints))
-            Dim lstFrames As New List(Of Bitmap)
-            For Each objImage As clsImageListItem In lstImageGroup(objCounter.ImageGroupId).ImageList
-                Using bmpImage As Bitmap = LoadImage(objImage.FilePath)
-                    lstFrames.Add(CutImage(bmpImage, objCounter.ClipSourceRect, objCounter.ClipSourcePoints))
-                End Using
+        ' Each group's images are read once, however many counters draw from the group.
+        Dim dicImages As New Dictionary(Of Integer, List(Of Bitmap))
+        Try
+            For Each objCounter As clsCounterInfoItem In objStyleInfo.CounterInfo
+                m_lstBlank.Add(CutImage(m_bmpBase, objCounter.ClipBaseRect, objCounter.ClipBasePoints))
+                If Not dicImages.ContainsKey(objCounter.ImageGroupId) Then
+                    dicImages(objCounter.ImageGroupId) = lstImageGroup(objCounter.ImageGroupId).ImageList.ConvertAll(Function(objImage) LoadImage(objImage.FilePath))
+                End If
+                m_lstFrames.Add(dicImages(objCounter.ImageGroupId).ConvertAll(Function(bmpImage) CutImage(bmpImage, objCounter.ClipSourceRect, objCounter.ClipSourcePoints)))
             Next
-            m_lstFrames.Add(lstFrames)
-        Next
+        Finally
+            For Each lstImages As List(Of Bitmap) In dicImages.Values
+                lstImages.ForEach(Sub(bmpImage) bmpImage.Dispose())
+            Next
+        End Try
     End Sub
 
     ''' <summary>Draws the base image into rect.</summary>
