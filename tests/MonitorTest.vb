@@ -100,10 +100,12 @@ Public Class MonitorTest
     <Fact>
     Public Sub SettingsAreAppliedAndSavedToTheStyle()
         Dim frm As frmMonitor = OpenMonitor()
-        Dim blnTypeLocked As Boolean
+        frm.DrawBeforeClear = True
+        Dim blnTypeLocked, blnDrawClearShown As Boolean
         Using New ModalAnswer(DialogResult.OK, Sub(dlg)
                                                    If TypeOf dlg Is BriviRen.dlgSetting Then
                                                        Dim dlgSet As BriviRen.dlgSetting = CType(dlg, BriviRen.dlgSetting)
+                                                       blnDrawClearShown = dlgSet.chkDrawClear.Checked
                                                        dlgSet.updFrameNumber.Value = 5
                                                        dlgSet.lstCounter.Items(0).Selected = True
                                                        dlgSet.btnEdit.PerformClick()
@@ -118,6 +120,9 @@ Public Class MonitorTest
             frm.mnuSetting.PerformClick()
         End Using
         Assert.True(blnTypeLocked)
+        ' The clear-before-drawing mode is shown and kept.
+        Assert.True(blnDrawClearShown)
+        Assert.True(frm.DrawBeforeClear)
         Assert.Equal(5, frm.StyleInfo.FrameNumber)
         Assert.Equal(200, frm.tmrDraw.Interval)
         Using objFileMng As New clsFileManager

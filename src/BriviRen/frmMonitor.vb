@@ -2058,6 +2058,7 @@ Public Class frmMonitor
             Dim dlgSetting As New dlgSetting
             dlgSetting.StyleFileName = m_strStyleFileName
             dlgSetting.StyleInfo = m_objStyleInfo
+            dlgSetting.DrawBeforeClear = Me.DrawBeforeClear
             If dlgSetting.ShowDialog = DialogResult.OK Then
                 ' Both timers are stopped before StyleInfo, the resource and the counter array are
                 ' replaced, so no tick runs against a half-rebuilt state. Any failure after this
