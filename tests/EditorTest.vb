@@ -175,6 +175,13 @@ Public Class EditorTest
         Assert.False(frm.cboListViewCombo.Visible)
         Assert.Equal("NewGroup", frm.lstCounter.Items(0).SubItems(6).Text)
         Assert.Equal(1, Project(frm).StyleInfo.CounterInfo(0).ImageGroupId)
+
+        ' Deleting the group puts the counter back in the base group, shown at once.
+        frm.cboImgGroup.SelectedIndex = 1
+        Using New ModalAnswer(DialogResult.Yes)
+            frm.btnImgGrDel.PerformClick()
+        End Using
+        Assert.Equal("基本イメージ", frm.lstCounter.Items(0).SubItems(6).Text)
         CloseWithoutSaving(frm)
     End Sub
 

@@ -243,6 +243,7 @@ Partial Public Class frmMain
                 SetImgSelectArea(-1)
                 'リスト表示
                 DrawImageList(0)
+                DrawCounterList(-1)
                 m_blnProjectLoad = False
             End If
 
