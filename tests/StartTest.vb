@@ -8,6 +8,7 @@ Public Class StartTest
 
         Public Function MainFormFor(ByVal ParamArray args() As String) As Form
             InternalCommandLine = New ReadOnlyCollection(Of String)(args)
+            If OnStartup(New ApplicationServices.StartupEventArgs(CommandLineArgs)) = False Then Return Nothing
             OnCreateMainForm()
             Return MainForm
         End Function
@@ -34,6 +35,14 @@ Public Class StartTest
         Dim strFolder As String = NewFolder()
         Dim strStyle As String = Path.Combine(strFolder, "test.jss")
         SaveStyle(MakeProject(strFolder, clsCounterInfoItem.CounterType.CPU_NOW, Color.Red, Color.Blue), strStyle)
+
+        ' A style file that can't be read is reported and logged, and no window opens.
+        Dim strMissing As String = Path.Combine(strFolder, "missing.jss")
+        Using objAnswer As New ModalAnswer(DialogResult.OK)
+            Assert.Null(New Start().MainFormFor(strMissing))
+            Assert.Contains(objAnswer.Messages, Function(strText) strText.Contains("JSL_E013005"))
+        End Using
+        Assert.Contains(strMissing, File.ReadAllText(Path.Combine(Application.StartupPath, "Error.txt")))
 
         Dim frm As frmMonitor = CType(New Start().MainFormFor(strStyle), frmMonitor)
         frm.Show()
