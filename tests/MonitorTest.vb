@@ -3,7 +3,7 @@ Public Class MonitorTest
 
     Private m_strStyle As String
 
-    ''' <summary>The monitor on a style whose counter has one frame a weekday, set up as the start does.</summary>
+    ''' <summary>The monitor on a style whose counter has one frame a weekday, opened by the program's start.</summary>
     Private Function OpenMonitor(Optional ByVal blnTrayIcon As Boolean = False) As frmMonitor
         Dim strFolder As String = NewFolder()
         m_strStyle = Path.Combine(strFolder, "week.jss")
@@ -11,13 +11,7 @@ Public Class MonitorTest
         objProject.StyleInfo.ShowTaskTrayIcon = blnTrayIcon
         SaveStyle(objProject, m_strStyle)
 
-        Dim frm As New frmMonitor
-        Using objFileMng As New clsFileManager
-            objFileMng.ReadStyleFile(m_strStyle)
-            frm.StyleFileName = m_strStyle
-            frm.StyleInfo = objFileMng.StyleInfo
-            frm.Resource = objFileMng.Resource
-        End Using
+        Dim frm As frmMonitor = CType(New Start().MainFormFor(m_strStyle), frmMonitor)
         frm.Show()
         Application.DoEvents()
         Return frm
@@ -46,12 +40,7 @@ Public Class MonitorTest
         Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.TEXT_FIXED, Color.White)
         objProject.StyleInfo.CounterInfo(0).Text = "W"
         SaveStyle(objProject, Path.Combine(strFolder, "text.jss"))
-        Dim frm As New frmMonitor
-        Using objFileMng As New clsFileManager
-            objFileMng.ReadStyleFile(Path.Combine(strFolder, "text.jss"))
-            frm.StyleInfo = objFileMng.StyleInfo
-            frm.Resource = objFileMng.Resource
-        End Using
+        Dim frm As frmMonitor = CType(New Start().MainFormFor(Path.Combine(strFolder, "text.jss")), frmMonitor)
         frm.Show()
 
         Dim bmpDraw As Bitmap = CType(Field(frm, "m_bmpDraw"), Bitmap)

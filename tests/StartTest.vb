@@ -1,18 +1,5 @@
-Imports System.Collections.ObjectModel
-
-''' <summary>The program's start (My.MyApplication.OnCreateMainForm) with a given command line.</summary>
+''' <summary>The program's start with a given command line.</summary>
 Public Class StartTest
-
-    Private Class Start
-        Inherits Global.My.MyApplication
-
-        Public Function MainFormFor(ByVal ParamArray args() As String) As Form
-            InternalCommandLine = New ReadOnlyCollection(Of String)(args)
-            If OnStartup(New ApplicationServices.StartupEventArgs(CommandLineArgs)) = False Then Return Nothing
-            OnCreateMainForm()
-            Return MainForm
-        End Function
-    End Class
 
     <Fact>
     Public Sub WithoutStyleFileTheEditorOpensLocked()

@@ -1,5 +1,18 @@
 Imports System.Reflection
 
+''' <summary>The program's start (My.MyApplication), run on a given command line.</summary>
+Friend Class Start
+    Inherits Global.My.MyApplication
+
+    ''' <summary>The window the start opens, or Nothing when it ends without one.</summary>
+    Public Function MainFormFor(ByVal ParamArray args() As String) As Form
+        InternalCommandLine = New ObjectModel.ReadOnlyCollection(Of String)(args)
+        If OnStartup(New ApplicationServices.StartupEventArgs(CommandLineArgs)) = False Then Return Nothing
+        OnCreateMainForm()
+        Return MainForm
+    End Function
+End Class
+
 ''' <summary>
 ''' Answers the modal windows a test's click opens while it lives, as a user would: each message
 ''' box with the given button (its text kept in Messages), every other modal window through the
