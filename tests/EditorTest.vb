@@ -34,6 +34,16 @@ Public Class EditorTest
         Return CType(Field(frm, "m_objProject"), clsProjectInfo)
     End Function
 
+    ''' <summary>Adds an image group through dlgImgGroup, named as given.</summary>
+    Private Sub AddImageGroup(ByVal frm As frmMain, ByVal strName As String)
+        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
+                                                   CType(dlg, dlgImgGroup).txtGroupName.Text = strName
+                                                   CType(dlg, dlgImgGroup).OK_Button.PerformClick()
+                                               End Sub)
+            frm.btnImgGrAdd.PerformClick()
+        End Using
+    End Sub
+
     Private Sub CloseWithoutSaving(ByVal frm As frmMain)
         Using New ModalAnswer(DialogResult.No)
             frm.Close()
@@ -82,12 +92,7 @@ Public Class EditorTest
     <Fact>
     Public Sub ImageGroupsAreAddedSwitchedAndDeleted()
         Dim frm As frmMain = NewProject(MakeImages(NewFolder(), 40, 20, Color.Red)(0))
-        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
-                                                   CType(dlg, dlgImgGroup).txtGroupName.Text = "Digits"
-                                                   CType(dlg, dlgImgGroup).OK_Button.PerformClick()
-                                               End Sub)
-            frm.btnImgGrAdd.PerformClick()
-        End Using
+        AddImageGroup(frm, "Digits")
         Assert.Equal(New Object() {"基本イメージ", "Digits"}, frm.cboImgGroup.Items.Cast(Of Object).ToArray())
         Assert.Equal(1, frm.cboImgGroup.SelectedIndex)
         Assert.Equal(0, frm.lstImage.Items.Count)
@@ -160,10 +165,10 @@ Public Class EditorTest
     <Fact>
     Public Sub TheImageGroupColumnSetsTheCountersGroup()
         Dim frm As frmMain = NewProject()
-        Using New ModalAnswer(DialogResult.OK, Sub(dlg) CType(dlg, dlgImgGroup).OK_Button.PerformClick())
-            frm.btnImgGrAdd.PerformClick()
-        End Using
+        AddImageGroup(frm, "NewGroup")
+        AddImageGroup(frm, "Later")
         frm.cboImgGroup.SelectedIndex = 0
+        frm.btnCntAdd.PerformClick()
         frm.btnCntAdd.PerformClick()
         frm.lstCounter.Items(0).Selected = True
 
@@ -175,13 +180,20 @@ Public Class EditorTest
         Assert.False(frm.cboListViewCombo.Visible)
         Assert.Equal("NewGroup", frm.lstCounter.Items(0).SubItems(6).Text)
         Assert.Equal(1, Project(frm).StyleInfo.CounterInfo(0).ImageGroupId)
+        frm.lstCounter.Items(0).Selected = False
+        frm.lstCounter.Items(1).Selected = True
+        Raise(frm.lstCounter, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, intX, frm.lstCounter.Items(1).Bounds.Top + 3, 0))
+        frm.cboListViewCombo.SelectedIndex = 2
 
-        ' Deleting the group puts the counter back in the base group, shown at once.
+        ' Deleting the group puts its counter back in the base group, shown at once; a counter of a
+        ' later group keeps its group.
         frm.cboImgGroup.SelectedIndex = 1
         Using New ModalAnswer(DialogResult.Yes)
             frm.btnImgGrDel.PerformClick()
         End Using
         Assert.Equal("基本イメージ", frm.lstCounter.Items(0).SubItems(6).Text)
+        Assert.Equal("Later", frm.lstCounter.Items(1).SubItems(6).Text)
+        Assert.Equal(1, Project(frm).StyleInfo.CounterInfo(1).ImageGroupId)
         CloseWithoutSaving(frm)
     End Sub
 

@@ -237,6 +237,9 @@ Partial Public Class frmMain
                         objCntRec.ImageGroupId = 0
                         objCntRec.ClipSourcePoints = objCntRec.ClipBasePoints
                         objCntRec.ClipSourceRect = objCntRec.ClipBaseRect
+                    ElseIf objCntRec.ImageGroupId > intSelIndex Then
+                        ' Counters of a later group keep that group, now one index lower.
+                        objCntRec.ImageGroupId -= 1
                     End If
                 Next
                 'イメージ選択範囲をクリア
