@@ -55,6 +55,32 @@ Public Class MonitorTest
     End Sub
 
     <Fact>
+    Public Sub EachSecondEveryCounterGetsItsOwnValue()
+        Dim strFolder As String = NewFolder()
+        ' A user counter without a path, a text average of a user counter (Mono's own memory
+        ' counter, held at the ceiling of 100) and a two-digit year as text.
+        Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.USER_NOW, Color.Red)
+        objProject.StyleInfo.CounterInfo.Add(New clsCounterInfoItem With {.Type = clsCounterInfoItem.CounterType.TEXT_USER_AVE, .UserCounter = "\Mono Memory\Total Physical Memory"})
+        objProject.StyleInfo.CounterInfo.Add(New clsCounterInfoItem With {.Type = clsCounterInfoItem.CounterType.TEXT_DAE_YY})
+        SaveStyle(objProject, Path.Combine(strFolder, "sampled.jss"))
+        Dim frm As frmMonitor = CType(New Start().MainFormFor(Path.Combine(strFolder, "sampled.jss")), frmMonitor)
+        frm.Show()
+
+        Dim dtmEnd As DateTime = Now.AddSeconds(5)
+        Do While frm.m_intSecond < 1 And Now < dtmEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.Equal(1, frm.m_intSecond)
+        Dim arrValues As Array = CType(Field(frm, "m_objCounterValue"), Array)
+        Dim fncValue As Func(Of Integer, Double) = Function(i) CDbl(arrValues.GetValue(i).GetType.GetField("dblCurrentValue").GetValue(arrValues.GetValue(i)))
+        ' One sample of 100 in the 60-second history.
+        Assert.Equal(100 / 60, fncValue(1), 6)
+        Assert.Equal(Now.Year Mod 100, fncValue(2))
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub ItIsDraggedTippedKeptOnTopAndClosed()
         Dim frm As frmMonitor = OpenMonitor(True)
         Assert.True(frm.NotifyIcon.Visible)

@@ -789,7 +789,9 @@ Public Class frmMonitor
                 Dim blnDispBit As Boolean
                 blnDispBit = False
                 Dim objType As clsCounterInfoItem.CounterType
-                Dim dblCounterValue As Double
+                ' Set anew for each counter; a type the Select below has no case for, such as a
+                ' fixed text, gets 0, not the previous counter's value.
+                Dim dblCounterValue As Double = 0.0
                 ' 使用する場合
                 If m_objStyleInfo.CounterInfo(intCounter).UseFlag Then
                     objType = m_objStyleInfo.CounterInfo(intCounter).Type
@@ -799,7 +801,11 @@ Public Class frmMonitor
                             ' ユーザー指定カウンタの場合
                             blnDispBit = True
                             ' カウンタ値取得
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = m_objCounterValue(intCounter).objPdhCouner.NextValue
+                            ' A user counter without a counter path has no counter object and
+                            ' keeps 0 in its history.
+                            If IsNothing(m_objCounterValue(intCounter).objPdhCouner) = False Then
+                                m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = m_objCounterValue(intCounter).objPdhCouner.NextValue
+                            End If
                             ' ユーザーのカウンタの更新の場合カウンタの設定を使用する
                             Select Case m_objStyleInfo.CounterInfo(intCounter).UserCounterMaxValueFlag
                                 ' Samples above the fixed ceiling are stored at the ceiling, so
@@ -831,7 +837,8 @@ Public Class frmMonitor
                             End Select
 
                             ' 使用時間の比率を求める
-                            If m_objStyleInfo.CounterInfo(intCounter).Type = clsCounterInfoItem.CounterType.USER_AVE Then
+                            If m_objStyleInfo.CounterInfo(intCounter).Type = clsCounterInfoItem.CounterType.USER_AVE Or _
+                               m_objStyleInfo.CounterInfo(intCounter).Type = clsCounterInfoItem.CounterType.TEXT_USER_AVE Then
                                 ' 平均値の場合
                                 Dim dblSum As Double
                                 dblSum = 0.0
@@ -883,8 +890,9 @@ Public Class frmMonitor
                             m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblMemCount
                             ' Free memory as a share of total. Example: 2048 of 8192 MB gives 25,
                             ' plus 0.9, which is 25.9. The +0.9 keeps Fix() in DrawText and the
-                            ' frame lookup from dropping one step.
-                            dblCounterValue = m_objCounterValue(intCounter).dblCounterValue(m_intSecond) / m_objCounterValue(intCounter).dblMaxValue * 100 + 0.9
+                            ' frame lookup from dropping one step. The total is read here, since a
+                            ' digit gauge's max is 10.
+                            dblCounterValue = m_objCounterValue(intCounter).dblCounterValue(m_intSecond) / (My.Computer.Info.TotalPhysicalMemory / 1024 ^ 2) * 100 + 0.9
                         Case clsCounterInfoItem.CounterType.DISK_NOW, clsCounterInfoItem.CounterType.TEXT_DISK_NOW, _
                              clsCounterInfoItem.CounterType.DISK_NOW_C1, clsCounterInfoItem.CounterType.DISK_NOW_C2, clsCounterInfoItem.CounterType.DISK_NOW_C3
                             ' ディスク全体の時間の場合
@@ -943,9 +951,9 @@ Public Class frmMonitor
                             End If
                             ' 使用時間の比率を求める
                             ' 値の場合()
-                            dblCounterValue = dblMemCount
                             ' 表示用データがメガバイト単位のためバイト単位に変換
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblCounterValue * 1024 ^ 2
+                            dblCounterValue = dblMemCount * 1024 ^ 2
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblCounterValue
                         Case clsCounterInfoItem.CounterType.TEXT_MEM_MAX
                             ' 物理メモリサイズの場合
                             ' 最大値をバイト単位にして返す
@@ -954,6 +962,11 @@ Public Class frmMonitor
                             ' 日付 年(YYYY)の場合
                             With Now
                                 dblCounterValue = .Year
+                            End With
+                        Case clsCounterInfoItem.CounterType.TEXT_DAE_YY
+                            ' 日付 年(YY)の場合
+                            With Now
+                                dblCounterValue = .Year Mod 100
                             End With
                         Case clsCounterInfoItem.CounterType.TEXT_MONTH
                             ' 日付 月の場合
@@ -1777,7 +1790,9 @@ Public Class frmMonitor
             End If
 
             ' テキスト描画
-            objGraph.DrawString(strDrawText, objCounter.TextFont, New SolidBrush(objCounter.FontColor), objCounter.ClipBaseRect)
+            Using objBrush As New SolidBrush(objCounter.FontColor)
+                objGraph.DrawString(strDrawText, objCounter.TextFont, objBrush, objCounter.ClipBaseRect)
+            End Using
 
         Catch ex As Exception
             ' Rethrown with the text, value and area attached. The draw timer's Catch then stops
