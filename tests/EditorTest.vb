@@ -148,6 +148,16 @@ Public Class EditorTest
             Assert.Equal(strName, Project(frm).StyleInfo.CounterInfo(1).CounterName)
         Next
 
+        ' A fixed text shows in its area as it is.
+        Using New ModalAnswer(DialogResult.OK, Sub(dlg)
+                                                   CType(dlg, dlgCounter).cboCategory.SelectedIndex = 8
+                                                   CType(dlg, dlgCounter).txtText.Text = "Hello"
+                                                   CType(dlg, dlgCounter).OK_Button.PerformClick()
+                                               End Sub)
+            frm.btnCntEdit.PerformClick()
+        End Using
+        Assert.Equal("Hello", frm.ctlImage.SelectPoints.Find(Function(objArea) objArea.ID = 1).Text)
+
         frm.lstCounter.Items(0).Selected = False
         frm.lstCounter.Items(1).Selected = True
         Using New ModalAnswer(DialogResult.Yes)
@@ -214,6 +224,16 @@ Public Class EditorTest
         Raise(frm.ctlImage, "OnKeyDown", New KeyEventArgs(Keys.Right))
         Assert.Equal(New Rectangle(10, 10, 72, 41), objCounter.ClipBaseRect)
         Assert.Equal("Base:(10 × 10) - (72 × 41)", frm.lblStsBaseArea.Text)
+
+        ' A click on the outline picks the whole area; Tab then picks its first corner.
+        Using objAnswer As New ModalAnswer(DialogResult.OK)
+            Raise(frm.ctlImage, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 40, 10, 0))
+            Raise(frm.ctlImage, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 40, 10, 0))
+            Raise(frm.ctlImage, "OnKeyDown", New KeyEventArgs(Keys.Tab))
+            Raise(frm.ctlImage, "OnKeyDown", New KeyEventArgs(Keys.Right))
+            Assert.Empty(objAnswer.Messages)
+        End Using
+        Assert.Equal(New Rectangle(11, 10, 71, 41), objCounter.ClipBaseRect)
 
         ' A polygon gains a point on its top edge and loses it again.
         frm.btnImgPolygon.PerformClick()
@@ -324,6 +344,13 @@ Public Class EditorTest
     <Fact>
     Public Sub ProjectsAreSavedOpenedAndClosingAsksToSave()
         Dim frm As frmMain = ReadyProject()
+        ' Cancelling the save-as that closing asks for keeps the editor open with its changes.
+        Using New ModalAnswer(DialogResult.Yes, Sub(dlg) dlg.Close())
+            frm.Close()
+        End Using
+        Assert.False(frm.IsDisposed)
+        Assert.True(CBool(Field(frm, "m_blnChangeFlag")))
+
         Dim strProject As String = Path.Combine(NewFolder(), "test.jsp")
         Using New ModalAnswer(DialogResult.OK, Sub(dlg) AnswerFileDialog(frm.dlgFileSave, strProject))
             frm.btnSave.PerformClick()

@@ -1124,7 +1124,9 @@ Public Class ctlImgSelect
                             Else
                                 Me.m_intEditPointIndex += 1
 
-                                If Me.m_intEditPointIndex >= Me.m_objSelPoints(Me.m_intEditAreaIndex).Points.Count Then
+                                ' From the whole-area move (POINT_SELECT_ALL) Tab goes to the first vertex.
+                                If Me.m_intEditPointIndex < 0 Or _
+                                   Me.m_intEditPointIndex >= Me.m_objSelPoints(Me.m_intEditAreaIndex).Points.Count Then
                                     Me.m_intEditPointIndex = 0
                                 End If
                             End If

@@ -79,8 +79,8 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' The close is never cancelled here. Choosing No discards the changes, and a failed
-            ' save is logged while the form still closes.
+            ' Choosing No discards the changes, and a failed save is logged while the form still
+            ' closes. Cancelling the save-as dialog cancels the close.
             If m_blnChangeFlag = True Then
                 If MessageBox.Show(GetMessage("プロジェクトの内容が変更されています。保存しますか？"), _
                                    MODULE_NM, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -90,6 +90,10 @@ Partial Public Class frmMain
                     ' uses whatever m_strProjectFileName then holds.
                     If m_strProjectFileName = "" Then
                         Call SaveAsProject()
+                        If m_strProjectFileName = "" Then
+                            e.Cancel = True
+                            Exit Sub
+                        End If
                     End If
                     SaveProject(m_strProjectFileName)
                 End If

@@ -454,14 +454,15 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub NewProject()
         Try
-            ' Answering No, or cancelling the save dialog inside SaveAsProject, still discards the
-            ' current project.
+            ' Answering No discards the current project; cancelling the save dialog inside
+            ' SaveAsProject keeps it open.
             If (m_blnChangeFlag) Then
                 If (MessageBox.Show( _
                             clsCommon.GetMessage("プロジェクトの内容が変更されています。保存しますか？"), MODULE_NM, _
                             MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
                     If (m_strProjectFileName = "") Then
                         SaveAsProject()
+                        If (m_strProjectFileName = "") Then Return
                     Else
                         SaveProject(m_strProjectFileName)
                     End If
@@ -552,6 +553,8 @@ Partial Public Class frmMain
                         SaveProject(m_strProjectFileName)
                     Else
                         SaveAsProject()
+                        ' A cancelled save-as keeps the open project.
+                        If (m_strProjectFileName = "") Then Return
                     End If
                 End If
             End If

@@ -422,10 +422,9 @@ Partial Public Class frmMain
                     strFormat = "XXXXX"
 
             End Select
-            ' For TEXT_FIXED the counter's text goes to ctlImage.Text, and the value returned
-            ' stays empty.
+            ' For TEXT_FIXED the counter's text is returned as it is.
             If objCounterInfo.Type = clsCounterInfoItem.CounterType.TEXT_FIXED Then
-                ctlImage.Text = objCounterInfo.Text
+                strRet = objCounterInfo.Text
             ElseIf objCounterInfo.Text = "" Then
                 strRet = strFormat
 
