@@ -243,8 +243,9 @@ Public Class ctlImgSelect
                     Me.m_objSelPoints.Clear()
                 Else
                     ' The caller's list is kept by reference. Later edits in this control change
-                    ' that same list.
+                    ' that same list. A vertex picked in the old list is no longer picked.
                     Me.m_objSelPoints = value
+                    m_intEditPointIndex = -1
                 End If
 
                 Dim intSelCount As Integer = 0
@@ -477,16 +478,16 @@ Public Class ctlImgSelect
                                 intMinX = rectTempBound.X
                             End If
 
-                            If intMaxX < rectTempBound.X + rectTempBound.Width Then
-                                intMaxX = rectTempBound.X + rectTempBound.Width
+                            If intMaxX < rectTempBound.X + rectTempBound.Width - 1 Then
+                                intMaxX = rectTempBound.X + rectTempBound.Width - 1
                             End If
 
                             If intMinY > rectTempBound.Y Then
                                 intMinY = rectTempBound.Y
                             End If
 
-                            If intMaxY < rectTempBound.Y + rectTempBound.Height Then
-                                intMaxY = rectTempBound.Y + rectTempBound.Height
+                            If intMaxY < rectTempBound.Y + rectTempBound.Height - 1 Then
+                                intMaxY = rectTempBound.Y + rectTempBound.Height - 1
                             End If
                         End If
 
@@ -622,10 +623,14 @@ Public Class ctlImgSelect
                 Dim objPoint As clsPointItem = Me.m_objSelPoints(i)
 
                 If objPoint.Text <> "" Then
-                    Gr.DrawString(objPoint.Text, objPoint.Font, New SolidBrush(objPoint.FontColor), objPoint.SelectAreaBound)
+                    Using objBrush As New SolidBrush(objPoint.FontColor)
+                        Gr.DrawString(objPoint.Text, objPoint.Font, objBrush, objPoint.SelectAreaBound)
+                    End Using
                 End If
 
-                Gr.DrawPolygon(New Pen(m_clrLineColor), objPoint.Points.ToArray)
+                Using objPen As New Pen(m_clrLineColor)
+                    Gr.DrawPolygon(objPen, objPoint.Points.ToArray)
+                End Using
 
                 If objPoint.Selected Then
                     ' Handles are 5-pixel circles centred on each point (offset 2), the same

@@ -337,7 +337,7 @@ Partial Public Class frmMain
     Private Sub btnImgDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImgDown.Click
         Try
             '最終行は下に移動できません。
-            If lstImage.Items(lstImage.Items.Count - 1).Selected = True Then Exit Sub
+            If lstImage.Items.Count = 0 OrElse lstImage.Items(lstImage.Items.Count - 1).Selected = True Then Exit Sub
 
             ' Going bottom-up lets a selected block slide down one row without its items passing
             ' each other. With A,B,C,D and B,C selected: C swaps with D, then B swaps with D,
@@ -409,7 +409,7 @@ Partial Public Class frmMain
     Private Sub btnImgUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImgUp.Click
         Try
             '先頭行は上に移動できません。
-            If lstImage.Items(0).Selected = True Then Exit Sub
+            If lstImage.Items.Count = 0 OrElse lstImage.Items(0).Selected = True Then Exit Sub
 
             ' Mirror of the down move: going top-down keeps a selected block together while it
             ' moves up one row.

@@ -542,7 +542,7 @@ Partial Public Class frmMain
                                     ctlImage.SetPointsItem(New clsPointItem(objPointItem.ID, _
                                                                             objPointItem.Selected, _
                                                                             objCounterInfo.ClipBasePoints, _
-                                                                            objCounterInfo.Text, _
+                                                                            Me.GetDrawText(objCounterInfo), _
                                                                             objCounterInfo.FontColor, _
                                                                             objCounterInfo.TextFont))
                                     ' On No the control goes back to the stored base points. The

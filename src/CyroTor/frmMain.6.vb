@@ -325,12 +325,12 @@ Partial Public Class frmMain
                     If objRect.Left + lstCounter.Columns(6).Width > lstCounter.Width Then
                         '右端まで考慮
                         objRect.Width = lstCounter.Width
-                        objRect.X = objRect.Left
+                        objRect.X = 0
                     Else
-                        ' A column partly scrolled off is covered only for its visible part: width
-                        ' 120 with Left -30 gives 90.
+                        ' A column partly scrolled off is covered only for its visible part, from
+                        ' the list's left edge: width 120 with Left -30 gives 90.
                         objRect.Width = lstCounter.Columns(6).Width + objRect.Left
-                        objRect.X = objRect.Left + 2
+                        objRect.X = 0
                     End If
                 Else
                     If lstCounter.Columns(6).Width > lstCounter.Width Then
@@ -589,17 +589,16 @@ Partial Public Class frmMain
             ' The settings file is kept next to the executable.
             strFilePath = System.IO.Path.Combine(Application.StartupPath, SETTING_FILE)
             ' A missing file yields default settings; read or parse errors are only logged, and
-            ' m_objSettings keeps its previous value.
+            ' give default settings too.
             If File.Exists(strFilePath) Then
 
                 Dim serializer As New XmlSerializer(GetType(clsSetting))
-                Dim fstr As New FileStream(strFilePath, FileMode.Open, FileAccess.Read)
+                Using fstr As New FileStream(strFilePath, FileMode.Open, FileAccess.Read)
 
-                ' 読み込んだデータを逆シリアル化し、設定項目に代入します
-                m_objSettings = CType(serializer.Deserialize(fstr), clsSetting)
+                    ' 読み込んだデータを逆シリアル化し、設定項目に代入します
+                    m_objSettings = CType(serializer.Deserialize(fstr), clsSetting)
 
-
-                fstr.Close()
+                End Using
 
             Else
                 m_objSettings = New clsSetting()
@@ -607,6 +606,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             clsLogWriter.WriteExceptionLog(New ApplicationException(clsCommon.GetMessage("[JSS_E012L60]設定ファイル読込処理失敗　ファイル名[{0}]", strFilePath), ex))
+            m_objSettings = New clsSetting()
         End Try
 
     End Sub
@@ -621,14 +621,15 @@ Partial Public Class frmMain
             ' XmlSerializerオブジェクトを作成します
             Dim serializer As New XmlSerializer(GetType(clsSetting))
             ' 書き込むファイルが既に存在している場合は、上書きする
-            Dim fstr As New FileStream(strFilePath, FileMode.Create, FileAccess.Write)
-            'シリアル化し、XMLファイルに保存します
-            serializer.Serialize(fstr, m_objSettings)
-            'ファイルを閉じます
-            fstr.Close()
+            Using fstr As New FileStream(strFilePath, FileMode.Create, FileAccess.Write)
+                'シリアル化し、XMLファイルに保存します
+                serializer.Serialize(fstr, m_objSettings)
+                'ファイルを閉じます
+            End Using
 
         Catch ex As Exception
-            clsLogWriter.WriteExceptionLog(New ApplicationException(clsCommon.GetMessage("[JSS_E012L61]設定ファイル書込処理失敗　ファイル名[{0}]", strFilePath), ex))
+            ' The option handler logs it and tells the user.
+            Throw New ApplicationException(clsCommon.GetMessage("[JSS_E012L61]設定ファイル書込処理失敗　ファイル名[{0}]", strFilePath), ex)
 
         End Try
 
