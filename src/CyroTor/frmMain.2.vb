@@ -86,16 +86,13 @@ Partial Public Class frmMain
                                    MODULE_NM, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 Else
-                    ' An unsaved project has no file name, so save-as runs first. The save below
-                    ' uses whatever m_strProjectFileName then holds.
+                    ' An unsaved project has no file name, so save-as runs, and saves it.
                     If m_strProjectFileName = "" Then
                         Call SaveAsProject()
-                        If m_strProjectFileName = "" Then
-                            e.Cancel = True
-                            Exit Sub
-                        End If
+                        e.Cancel = (m_strProjectFileName = "")
+                    Else
+                        SaveProject(m_strProjectFileName)
                     End If
-                    SaveProject(m_strProjectFileName)
                 End If
             End If
 
