@@ -633,19 +633,18 @@ Public Class ctlImgSelect
                 End Using
 
                 If objPoint.Selected Then
-                    ' Handles are 5-pixel circles centred on each point (offset 2), the same
-                    ' values as POINT_DRAW_POS and POINT_DRAW_SIZE. In a whole-area move all
+                    ' Handles are circles centred on each point. In a whole-area move all
                     ' handles are black.
                     If Me.m_intEditPointIndex = POINT_SELECT_ALL Then
                         For ii As Integer = 0 To objPoint.Points.Count - 1
-                            Gr.FillEllipse(Brushes.Black, objPoint.Points(ii).X - 2, objPoint.Points(ii).Y - 2, 5, 5)
-                            Gr.DrawEllipse(Pens.White, objPoint.Points(ii).X - 2, objPoint.Points(ii).Y - 2, 5, 5)
+                            Gr.FillEllipse(Brushes.Black, objPoint.Points(ii).X - POINT_DRAW_POS, objPoint.Points(ii).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
+                            Gr.DrawEllipse(Pens.White, objPoint.Points(ii).X - POINT_DRAW_POS, objPoint.Points(ii).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
                         Next
                     ElseIf Me.m_intEditAreaIndex = i Then
                         For ii As Integer = 0 To objPoint.Points.Count - 1
                             If ii <> Me.m_intEditPointIndex Then
-                                Gr.FillEllipse(Brushes.White, objPoint.Points(ii).X - 2, objPoint.Points(ii).Y - 2, 5, 5)
-                                Gr.DrawEllipse(Pens.Black, objPoint.Points(ii).X - 2, objPoint.Points(ii).Y - 2, 5, 5)
+                                Gr.FillEllipse(Brushes.White, objPoint.Points(ii).X - POINT_DRAW_POS, objPoint.Points(ii).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
+                                Gr.DrawEllipse(Pens.Black, objPoint.Points(ii).X - POINT_DRAW_POS, objPoint.Points(ii).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
                             End If
                         Next
 
@@ -653,8 +652,8 @@ Public Class ctlImgSelect
                         ' skips it when the index is -1 or POINT_SELECT_ALL.
                         If Me.m_intEditPointIndex >= 0 And _
                            Me.m_intEditPointIndex < objPoint.Points.Count Then
-                            Gr.FillEllipse(Brushes.Black, objPoint.Points(Me.m_intEditPointIndex).X - 2, objPoint.Points(Me.m_intEditPointIndex).Y - 2, 5, 5)
-                            Gr.DrawEllipse(Pens.White, objPoint.Points(Me.m_intEditPointIndex).X - 2, objPoint.Points(Me.m_intEditPointIndex).Y - 2, 5, 5)
+                            Gr.FillEllipse(Brushes.Black, objPoint.Points(Me.m_intEditPointIndex).X - POINT_DRAW_POS, objPoint.Points(Me.m_intEditPointIndex).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
+                            Gr.DrawEllipse(Pens.White, objPoint.Points(Me.m_intEditPointIndex).X - POINT_DRAW_POS, objPoint.Points(Me.m_intEditPointIndex).Y - POINT_DRAW_POS, POINT_DRAW_SIZE, POINT_DRAW_SIZE)
                         End If
                     End If
                 End If
@@ -1589,13 +1588,13 @@ Public Class ctlImgSelect
             Dim intPointNum As Integer = objPoints.Length
             Dim intIndex1 As Integer = intPointNum - 1
 
-            ' Tests a 9-pixel cross (±4 horizontally and vertically) centred on the cursor against
-            ' every edge. So a hit means the cursor is near the outline, not merely inside the
-            ' area.
+            ' Tests a cross of ±POINT_SELECT_POS, horizontal and vertical, centred on the cursor
+            ' against every edge. So a hit means the cursor is near the outline, not merely inside
+            ' the area.
             For i As Integer = 0 To objPoints.Length - 1
                 'Point1-Point2間の水平線
-                Dim objPoint1 As New Point(intPointX - 4, intPointY)
-                Dim objPoint2 As New Point(intPointX + 4, intPointY)
+                Dim objPoint1 As New Point(intPointX - POINT_SELECT_POS, intPointY)
+                Dim objPoint2 As New Point(intPointX + POINT_SELECT_POS, intPointY)
 
                 If intersectionEX(objPoint1, objPoint2, objPoints(intIndex1), objPoints(i)) Then
 
@@ -1607,8 +1606,8 @@ Public Class ctlImgSelect
                 End If
 
                 'Point1-Point2間の垂直線
-                objPoint1 = New Point(intPointX, intPointY - 4)
-                objPoint2 = New Point(intPointX, intPointY + 4)
+                objPoint1 = New Point(intPointX, intPointY - POINT_SELECT_POS)
+                objPoint2 = New Point(intPointX, intPointY + POINT_SELECT_POS)
 
                 If intersectionEX(objPoint1, objPoint2, objPoints(intIndex1), objPoints(i)) Then
 

@@ -200,7 +200,7 @@ Partial Public Class frmMain
 
             Case ChrW(Keys.Escape)
                 ' [ESC]
-                cboListViewCombo.Text = m_objlvItem.SubItems(6).Text
+                cboListViewCombo.Text = m_objlvItem.SubItems(COL_IMG_GROUP).Text
                 cboListViewCombo.Visible = False
 
             Case ChrW(Keys.Enter)
@@ -223,7 +223,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            m_objlvItem.SubItems(6).Text = cboListViewCombo.Text
+            m_objlvItem.SubItems(COL_IMG_GROUP).Text = cboListViewCombo.Text
 
             ' The combo index is stored directly as ImageGroupId, so the item order in the box
             ' must match the group ids, with index 0 meaning no group.
@@ -257,7 +257,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            m_objlvItem.SubItems(6).Text = cboListViewCombo.Text
+            m_objlvItem.SubItems(COL_IMG_GROUP).Text = cboListViewCombo.Text
 
             If m_objlvCounter.ImageGroupId <> cboListViewCombo.SelectedIndex Then
                 m_blnChangeFlag = True
@@ -306,14 +306,13 @@ Partial Public Class frmMain
             End If
 
             ' 対象アイテムの矩形領域を取得
-            objRect = m_objlvItem.SubItems(6).Bounds
+            objRect = m_objlvItem.SubItems(COL_IMG_GROUP).Bounds
 
-            ' Only a click inside column 6, the image group column, opens the box; SubItems(6) and
-            ' Columns(6) must refer to the same column.
+            ' Only a click inside the image group column opens the box.
             If objRect.Left <= e.X And e.X <= objRect.Left + objRect.Width Then
                 ' 選択されたイメージリストグループ設定部分が選択された場合
 
-                If objRect.Left + lstCounter.Columns(6).Width < 0 Then
+                If objRect.Left + lstCounter.Columns(COL_IMG_GROUP).Width < 0 Then
                     ' The column is scrolled fully past the left edge, so there is nothing to
                     ' cover.
                     Exit Sub
@@ -322,22 +321,22 @@ Partial Public Class frmMain
                 ' コンボボックスのサイズを対象アイテムの矩形に一致させる
                 If objRect.Left < 0 Then
                     'リストビューをスクロールして選択した場合
-                    If objRect.Left + lstCounter.Columns(6).Width > lstCounter.Width Then
+                    If objRect.Left + lstCounter.Columns(COL_IMG_GROUP).Width > lstCounter.Width Then
                         '右端まで考慮
                         objRect.Width = lstCounter.Width
                         objRect.X = 0
                     Else
                         ' A column partly scrolled off is covered only for its visible part, from
                         ' the list's left edge: width 120 with Left -30 gives 90.
-                        objRect.Width = lstCounter.Columns(6).Width + objRect.Left
+                        objRect.Width = lstCounter.Columns(COL_IMG_GROUP).Width + objRect.Left
                         objRect.X = 0
                     End If
                 Else
-                    If lstCounter.Columns(6).Width > lstCounter.Width Then
+                    If lstCounter.Columns(COL_IMG_GROUP).Width > lstCounter.Width Then
                         '右端まで考慮
                         objRect.Width = lstCounter.Width
                     Else
-                        objRect.Width = lstCounter.Columns(6).Width
+                        objRect.Width = lstCounter.Columns(COL_IMG_GROUP).Width
                         objRect.X = objRect.Left + 2  '何故か右にずれるので調整
                     End If
                 End If
@@ -346,7 +345,7 @@ Partial Public Class frmMain
                 objRect.Y = objRect.Y + lstCounter.Top
                 objRect.X = objRect.X + lstCounter.Left
                 cboListViewCombo.Bounds = objRect
-                cboListViewCombo.Text = m_objlvItem.SubItems(6).Text
+                cboListViewCombo.Text = m_objlvItem.SubItems(COL_IMG_GROUP).Text
                 ' コンボボックスを表示する
                 cboListViewCombo.Visible = True
                 cboListViewCombo.BringToFront()
