@@ -308,7 +308,7 @@ Public Class dlgSetting
         Try
             ' Each value is compared before it is written, so the change flag reflects a real
             ' difference from the style.
-            If CType(m_objStyleInfo.FrameNumber, Decimal) <> updFrameNumber.Value Then
+            If m_objStyleInfo.FrameNumber <> updFrameNumber.Value Then
                 m_blnChangeFlag = True
             End If
             m_objStyleInfo.FrameNumber = updFrameNumber.Value

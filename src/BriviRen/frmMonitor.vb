@@ -1797,7 +1797,7 @@ Public Class frmMonitor
         Catch ex As Exception
             ' Rethrown with the text, value and area attached. The draw timer's Catch then stops
             ' animation.
-            Throw New System.ApplicationException(clsCommon.GetMessage("[JSL_E014L12]テキスト描画失敗　テキスト[{0}]　値[{1}]　位置[{2}]", objCounter.Text, CStr(lngValue), objCounter.ClipBaseRect.ToString), ex)
+            Throw New System.ApplicationException(clsCommon.GetMessage("[JSL_E014L12]テキスト描画失敗　テキスト[{0}]　値[{1}]　位置[{2}]", objCounter.Text, lngValue, objCounter.ClipBaseRect.ToString), ex)
         End Try
 
 
@@ -1989,7 +1989,7 @@ Public Class frmMonitor
             Next
             Return ret
         Catch ex As Exception
-            Throw New System.ApplicationException(clsCommon.GetMessage("[JSL_E014L07]カウンタＩＤ取得処理失敗　X:[{0}]　Y:[{1}]", CStr(nX), CStr(nY)), ex)
+            Throw New System.ApplicationException(clsCommon.GetMessage("[JSL_E014L07]カウンタＩＤ取得処理失敗　X:[{0}]　Y:[{1}]", nX, nY), ex)
         End Try
     End Function
 #End Region

@@ -214,7 +214,7 @@ Public Class ctlImgSelect
                 DrawSelectArea()
 
             Catch ex As Exception
-                Throw New ApplicationException(clsCommon.GetMessage(CStr("[JSS_E001L01]イメージファイル読み込み失敗　ファイル名[{0}]"), New String() {value}), ex)
+                Throw New ApplicationException(clsCommon.GetMessage("[JSS_E001L01]イメージファイル読み込み失敗　ファイル名[{0}]", value), ex)
             End Try
 
         End Set
@@ -1028,13 +1028,13 @@ Public Class ctlImgSelect
     Protected Overrides Function IsInputKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         ' Arrow keys and Tab are normally taken for focus navigation. Returning True sends them to
-        ' KeyDown. Keys.Shift Or Keys.LButton Or Keys.Back is Shift + 9, which equals Shift+Tab.
+        ' KeyDown.
         If (keyData = Keys.Up) Or _
            (keyData = Keys.Down) Or _
            (keyData = Keys.Left) Or _
            (keyData = Keys.Right) Or _
            (keyData = Keys.Tab) Or _
-           (keyData = (Keys.Shift Or Keys.LButton Or Keys.Back)) Then
+           (keyData = (Keys.Shift Or Keys.Tab)) Then
 
             Return True
         Else
@@ -1147,7 +1147,7 @@ Public Class ctlImgSelect
             End If
 
         Catch ex As Exception
-            Call WriteExceptionLog(New ApplicationException(clsCommon.GetMessage("[JSS_E001L12]キープレスイベント処理失敗　キーコード[{0}]", New String() {CType(Me.m_intDownKey, System.Enum).ToString()}), ex))
+            Call WriteExceptionLog(New ApplicationException(clsCommon.GetMessage("[JSS_E001L12]キープレスイベント処理失敗　キーコード[{0}]", Me.m_intDownKey.ToString()), ex))
 
             MessageBox.Show(clsCommon.GetMessage("[JSS_E001008]\nキープレスイベント処理に失敗しました。"), MODULE_NM, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

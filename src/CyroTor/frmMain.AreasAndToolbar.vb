@@ -10,8 +10,6 @@ Imports BriviRen
 Imports BriviRen.clsCommon
 Imports BriviRen.clsLogWriter
 Imports BriviRen.clsProjectInfo
-Imports BriviRen.clsImageGroupItem
-Imports BriviRen.clsImageItem
 Imports BriviRen.clsCounterInfoItem
 Imports BriviRen.clsStyleInfo
 Imports BriviRen.clsMonitorResource
@@ -533,7 +531,7 @@ Partial Public Class frmMain
                                            "「いいえ」を選択すると現在変更されている内容はキャンセルされます。"
                                 ' The group name is taken from cboImgGroup by ImageGroupId, which
                                 ' relies on the combo items being in group ID order.
-                                If MessageBox.Show(GetMessage(strMsgId, CStr(Me.cboImgGroup.Items(objCounterInfo.ImageGroupId).ToString)), _
+                                If MessageBox.Show(GetMessage(strMsgId, Me.cboImgGroup.Items(objCounterInfo.ImageGroupId).ToString), _
                                         MODULE_NM, _
                                         MessageBoxButtons.YesNo, _
                                         MessageBoxIcon.Question) = DialogResult.No Then

@@ -170,7 +170,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' オプションメニュー選択(クリックのみ）
     ''' </summary>
-    Private Sub mnuOption_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOption.Click
+    Private Sub mnuOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOption.Click
         Try
             Dim dlgSetting As New dlgSetting()
 
