@@ -8,7 +8,7 @@ Public Class CounterDialogTest
     <Fact>
     Public Sub OkReturnsTheEditedListAndTheChange()
         Dim lstCaller As List(Of clsCounterInfoItem) = Counters()
-        Dim dlg As New dlgCounter With {.CounerList = lstCaller, .SelectIndex = 1, .MonitorMode = False}
+        Dim dlg As New dlgCounter With {.CounterList = lstCaller, .SelectIndex = 1, .MonitorMode = False}
         Using New ModalAnswer(DialogResult.OK, Sub(frm)
                                                    dlg.txtCounterName.Text = "Clock"
                                                    dlg.cboCategory.SelectedIndex = 6
@@ -18,33 +18,33 @@ Public Class CounterDialogTest
                                                End Sub)
             Assert.Equal(DialogResult.OK, dlg.ShowDialog())
         End Using
-        Assert.True(dlg.ChageFlag)
+        Assert.True(dlg.ChangeFlag)
         Assert.Equal("Second", lstCaller(1).CounterName)
-        With dlg.CounerList(1)
+        With dlg.CounterList(1)
             Assert.Equal("Clock", .CounterName)
             Assert.Equal(clsCounterInfoItem.CounterType.TIME_SECOND, .Type)
             Assert.False(.UseFlag)
         End With
-        Assert.Equal("First", dlg.CounerList(0).CounterName)
+        Assert.Equal("First", dlg.CounterList(0).CounterName)
     End Sub
 
     <Fact>
     Public Sub CancelLeavesTheCountersAsTheyWere()
         Dim lstCaller As List(Of clsCounterInfoItem) = Counters()
-        Dim dlg As New dlgCounter With {.CounerList = lstCaller, .SelectIndex = 0}
+        Dim dlg As New dlgCounter With {.CounterList = lstCaller, .SelectIndex = 0}
         Using New ModalAnswer(DialogResult.OK, Sub(frm)
                                                    dlg.txtCounterName.Text = "Changed"
                                                    dlg.Cancel_Button.PerformClick()
                                                End Sub)
             Assert.Equal(DialogResult.Cancel, dlg.ShowDialog())
         End Using
-        Assert.False(dlg.ChageFlag)
+        Assert.False(dlg.ChangeFlag)
         Assert.Equal("First", lstCaller(0).CounterName)
     End Sub
 
     <Fact>
     Public Sub AnEmptyNameKeepsTheDialogOpen()
-        Dim dlg As New dlgCounter With {.CounerList = Counters(), .SelectIndex = 0}
+        Dim dlg As New dlgCounter With {.CounterList = Counters(), .SelectIndex = 0}
         Dim blnStillOpen As Boolean
         Using objAnswer As New ModalAnswer(DialogResult.OK, Sub(frm)
                                                                 dlg.txtCounterName.Text = " "
@@ -56,7 +56,7 @@ Public Class CounterDialogTest
             Assert.Contains(objAnswer.Messages, Function(strText) strText.Contains("カウンタ名を入力してください"))
         End Using
         Assert.True(blnStillOpen)
-        Assert.False(dlg.ChageFlag)
+        Assert.False(dlg.ChangeFlag)
     End Sub
 
 End Class

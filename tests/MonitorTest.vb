@@ -61,7 +61,7 @@ Public Class MonitorTest
         ' counter, held at the ceiling of 100) and a two-digit year as text.
         Dim objProject As clsProjectInfo = MakeProject(strFolder, clsCounterInfoItem.CounterType.USER_NOW, Color.Red)
         objProject.StyleInfo.CounterInfo.Add(New clsCounterInfoItem With {.Type = clsCounterInfoItem.CounterType.TEXT_USER_AVE, .UserCounter = "\Mono Memory\Total Physical Memory"})
-        objProject.StyleInfo.CounterInfo.Add(New clsCounterInfoItem With {.Type = clsCounterInfoItem.CounterType.TEXT_DAE_YY})
+        objProject.StyleInfo.CounterInfo.Add(New clsCounterInfoItem With {.Type = clsCounterInfoItem.CounterType.TEXT_DATE_YY})
         SaveStyle(objProject, Path.Combine(strFolder, "sampled.jss"))
         Dim frm As frmMonitor = CType(New Start().MainFormFor(Path.Combine(strFolder, "sampled.jss")), frmMonitor)
         frm.Show()

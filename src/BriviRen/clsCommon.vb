@@ -124,7 +124,7 @@ Public Class clsCommon
     ''' The instances of the "Network Interface" performance counters in name order; (0) is LAN1
     ''' and (1) LAN2, an empty name where the machine has fewer.
     ''' </summary>
-    Public Shared ReadOnly Property NetworkInstans() As String()
+    Public Shared ReadOnly Property NetworkInstances() As String()
         Get
             Dim lstNames As New List(Of String)(New PerformanceCounterCategory("Network Interface").GetInstanceNames())
             lstNames.Sort()

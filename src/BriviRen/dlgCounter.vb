@@ -1,7 +1,7 @@
 Namespace BriviRen
 ''' <summary>
-''' The counter edit dialog. It edits counter SelectIndex of its own copy of CounerList, so the
-''' caller's counters change only when it takes CounerList back after OK; ChageFlag tells whether
+''' The counter edit dialog. It edits counter SelectIndex of its own copy of CounterList, so the
+''' caller's counters change only when it takes CounterList back after OK; ChangeFlag tells whether
 ''' OK changed anything. In MonitorMode, the default, the style's images are fixed, so category
 ''' and type cannot be changed.
 ''' </summary>
@@ -24,7 +24,7 @@ Public Class dlgCounter
     '****************************************
     ' Property
     '****************************************
-    Public Property CounerList() As List(Of clsCounterInfoItem)
+    Public Property CounterList() As List(Of clsCounterInfoItem)
         Get
             Return m_lstCounter
         End Get
@@ -42,7 +42,7 @@ Public Class dlgCounter
         End Set
     End Property
 
-    Public ReadOnly Property ChageFlag() As Boolean
+    Public ReadOnly Property ChangeFlag() As Boolean
         Get
             Return m_blnChangeFlag
         End Get

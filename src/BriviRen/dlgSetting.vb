@@ -42,7 +42,7 @@ Public Class dlgSetting
         End Set
     End Property
 
-    Public ReadOnly Property ChageFlag() As Boolean
+    Public ReadOnly Property ChangeFlag() As Boolean
         Get
             Return m_blnChangeFlag
         End Get
@@ -155,15 +155,15 @@ Public Class dlgSetting
 
             'カウンタ編集画面を表示する。
             Dim dlgCounter As New dlgCounter
-            dlgCounter.CounerList = m_objStyleInfo.CounterInfo
+            dlgCounter.CounterList = m_objStyleInfo.CounterInfo
             ' intIndex still equals the selected row here, because the search loop left through
             ' Exit For on that row. A row that is not selected never reaches this line.
             dlgCounter.SelectIndex = intIndex
 
             If dlgCounter.ShowDialog = Windows.Forms.DialogResult.OK Then
-                If dlgCounter.ChageFlag Then
+                If dlgCounter.ChangeFlag Then
                     '編集行を再描画
-                    m_objStyleInfo.CounterInfo = dlgCounter.CounerList
+                    m_objStyleInfo.CounterInfo = dlgCounter.CounterList
                     m_blnChangeFlag = True
                     DrawCounterList()
                 End If
@@ -208,15 +208,15 @@ Public Class dlgSetting
 
             'カウンタ編集画面を表示する。
             Dim dlgCounter As New dlgCounter
-            dlgCounter.CounerList = m_objStyleInfo.CounterInfo
+            dlgCounter.CounterList = m_objStyleInfo.CounterInfo
             ' intIndex still equals the selected row, as in the double-click handler, because the
             ' loop above exits on the first selected row.
             dlgCounter.SelectIndex = intIndex
 
             If dlgCounter.ShowDialog = Windows.Forms.DialogResult.OK Then
-                If dlgCounter.ChageFlag Then
+                If dlgCounter.ChangeFlag Then
                     '編集行を再描画
-                    m_objStyleInfo.CounterInfo = dlgCounter.CounerList
+                    m_objStyleInfo.CounterInfo = dlgCounter.CounterList
                     m_blnChangeFlag = True
                     DrawCounterList()
                 End If

@@ -44,7 +44,7 @@ Public Class frmMonitor
     Private Enum DrawFlag
         None = 0          ' 描画しない
         CounterOnly       ' カウンタと文字を描画します。
-        BaseAndCouner    ' ベースと、カウンタと文字を描画します。
+        BaseAndCounter    ' ベースと、カウンタと文字を描画します。
     End Enum
 
     ' カウンタ値情報
@@ -57,7 +57,7 @@ Public Class frmMonitor
         ''' </summary>
         Dim dblCurrentValue As Double       ' 現在表示しているカウンタ値(画像番号)
         ''' <summary>
-        ''' Value actually drawn. Each draw tick moves it towards dblCurrentValue by dblMoveRenge.
+        ''' Value actually drawn. Each draw tick moves it towards dblCurrentValue by dblMoveRange.
         ''' </summary>
         Dim dblDisplayValue As Double       ' ユーザが選択している値
         ''' <summary>
@@ -66,18 +66,18 @@ Public Class frmMonitor
         ''' </summary>
         Dim dblCounterValue() As Double     ' カウンタ値
         Dim dblMaxValue As Double           ' 最大値
-        Dim objPdhCouner As PerformanceCounter   ' PDHカウンタオブジェクト
+        Dim objPdhCounter As PerformanceCounter   ' PDHカウンタオブジェクト
         ''' <summary>
         ''' Step in percentage points per draw tick. It is derived from the speed setting divided by
         ''' FrameNumber.
         ''' </summary>
-        Dim dblMoveRenge As Double          ' 前秒から移動する幅
+        Dim dblMoveRange As Double          ' 前秒から移動する幅
         Dim intImgID As Integer             ' 現在表示している画像番号
         ''' <summary>
         ''' (ImageCount - 1) / 100. A 0–100 display value times this gives the frame index. Example:
         ''' 11 images give 0.1, so 100 maps to frame 10.
         ''' </summary>
-        Dim dblImageIdRenge As Double       ' カウンタ値と画像種類の比率
+        Dim dblImageIdRange As Double       ' カウンタ値と画像種類の比率
     End Structure
 
     ' カウンタ取得オブジェクト
@@ -190,9 +190,9 @@ Public Class frmMonitor
             ' m_objCounterValue is Nothing if CreateCounter never ran. The exception then ends
             ' this Try and the remaining Dispose calls in it are skipped.
             For intCounter = 0 To m_objCounterValue.Length - 1
-                If IsNothing(m_objCounterValue(intCounter).objPdhCouner) = False Then
-                    m_objCounterValue(intCounter).objPdhCouner.Dispose()
-                    m_objCounterValue(intCounter).objPdhCouner = Nothing
+                If IsNothing(m_objCounterValue(intCounter).objPdhCounter) = False Then
+                    m_objCounterValue(intCounter).objPdhCounter.Dispose()
+                    m_objCounterValue(intCounter).objPdhCounter = Nothing
                 End If
             Next
             If IsNothing(m_objCpuCounter) = False Then
@@ -280,16 +280,16 @@ Public Class frmMonitor
             Me.TopMost = m_blnTopMost
 
             ' 読み込んだメモリ上に書く
-            Dim objGpahics As Graphics
-            objGpahics = Graphics.FromImage(m_bmpDraw)
-            m_objResource.DrawBaseBitmap(objGpahics, New Rectangle(0, 0, m_objStyleInfo.ImageSize.Width, m_objStyleInfo.ImageSize.Height))
+            Dim objGraphics As Graphics
+            objGraphics = Graphics.FromImage(m_bmpDraw)
+            m_objResource.DrawBaseBitmap(objGraphics, New Rectangle(0, 0, m_objStyleInfo.ImageSize.Width, m_objStyleInfo.ImageSize.Height))
             ' Drawn from the last counter to the first, so lower-index counters end up on top
             ' where clips overlap. Every counter, used or not, gets frame 0 here.
             For intCounter As Integer = m_objStyleInfo.CounterInfo.Count - 1 To 0 Step -1
-                m_objResource.DrawBitmap(objGpahics, intCounter, 0, m_objStyleInfo.CounterInfo(intCounter).ClipBaseRect.Location)
+                m_objResource.DrawBitmap(objGraphics, intCounter, 0, m_objStyleInfo.CounterInfo(intCounter).ClipBaseRect.Location)
             Next
-            objGpahics.Dispose()
-            objGpahics = Nothing
+            objGraphics.Dispose()
+            objGraphics = Nothing
 
             ' テストモードの時は設定メニューを無効にする
             If m_blnTestMode Then
@@ -355,7 +355,7 @@ Public Class frmMonitor
                 m_objCounterValue(intCounter).dblCurrentValue = -1
                 m_objCounterValue(intCounter).dblDisplayValue = 0.0
                 m_objCounterValue(intCounter).intImgID = 0
-                m_objCounterValue(intCounter).dblImageIdRenge = 0.0
+                m_objCounterValue(intCounter).dblImageIdRange = 0.0
             Next
 
             Dim category As String
@@ -412,10 +412,10 @@ Public Class frmMonitor
                                 End If
 
                                 ' カウンタ設定
-                                m_objCounterValue(intCounter).objPdhCouner = New PerformanceCounter(category, counter, instance, machine)
+                                m_objCounterValue(intCounter).objPdhCounter = New PerformanceCounter(category, counter, instance, machine)
                             Else
                                 ' ユーザーカウンタの設定がない場合
-                                m_objCounterValue(intCounter).objPdhCouner = Nothing
+                                m_objCounterValue(intCounter).objPdhCounter = Nothing
                             End If
                             ' ユーザーのカウンタの更新の場合カウンタの設定を使用する
                             If m_objStyleInfo.CounterInfo(intCounter).UserCounterMaxValueFlag = clsCounterInfoItem.MaxValueFlag.FIXED Then
@@ -425,7 +425,7 @@ Public Class frmMonitor
                                 ' 最大値が自動の場合
                                 m_objCounterValue(intCounter).dblMaxValue = 1.0
                             End If
-                        ' One Processor counter is shared by all CPU gauges. objPdhCouner stays
+                        ' One Processor counter is shared by all CPU gauges. objPdhCounter stays
                         ' Nothing because the sampler reads m_objCpuCounter directly. The reading
                         ' is already a percentage, so the max is 100.
                         Case clsCounterInfoItem.CounterType.CPU_NOW, clsCounterInfoItem.CounterType.CPU_AVE, _
@@ -440,7 +440,7 @@ Public Class frmMonitor
                                 counter = "% Processor Time"
                                 m_objCpuCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.CPU_NOW_C1, clsCounterInfoItem.CounterType.CPU_NOW_C2, clsCounterInfoItem.CounterType.CPU_NOW_C3, _
                              clsCounterInfoItem.CounterType.CPU_AVE_C1, clsCounterInfoItem.CounterType.CPU_AVE_C2, clsCounterInfoItem.CounterType.CPU_AVE_C3
@@ -453,7 +453,7 @@ Public Class frmMonitor
                                 counter = "% Processor Time"
                                 m_objCpuCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             ' Digit variants use 10 as the ceiling for a single extracted digit.
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         Case clsCounterInfoItem.CounterType.MEM_NOW, clsCounterInfoItem.CounterType.TEXT_MEM_NOW, _
@@ -467,7 +467,7 @@ Public Class frmMonitor
                                 counter = "Available MBytes"
                                 m_objMemCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             ' Total physical memory in MB, matching the unit of "Available
                             ' MBytes". Example: 8 GiB gives 8192.
                             m_objCounterValue(intCounter).dblMaxValue = My.Computer.Info.TotalPhysicalMemory / 1024 ^ 2
@@ -481,7 +481,7 @@ Public Class frmMonitor
                                 counter = "Available MBytes"
                                 m_objMemCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         Case clsCounterInfoItem.CounterType.DISK_NOW, clsCounterInfoItem.CounterType.DISK_AVE, _
                              clsCounterInfoItem.CounterType.TEXT_DISK_NOW, clsCounterInfoItem.CounterType.TEXT_DISK_AVE
@@ -494,7 +494,7 @@ Public Class frmMonitor
                                 counter = "% Disk Time"
                                 m_objDiskCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.DISK_NOW_C1, clsCounterInfoItem.CounterType.DISK_NOW_C2, clsCounterInfoItem.CounterType.DISK_NOW_C3, _
                              clsCounterInfoItem.CounterType.DISK_AVE_C1, clsCounterInfoItem.CounterType.DISK_AVE_C2, clsCounterInfoItem.CounterType.DISK_AVE_C3
@@ -507,7 +507,7 @@ Public Class frmMonitor
                                 counter = "% Disk Time"
                                 m_objDiskCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         Case clsCounterInfoItem.CounterType.DISKRD_NOW, clsCounterInfoItem.CounterType.TEXT_DISKRD_NOW
                             ' ディスク全体の時間の場合(ReadTime)
@@ -519,7 +519,7 @@ Public Class frmMonitor
                                 counter = "% Disk Read Time"
                                 m_objDiskRdCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.DISKRD_NOW_C1, clsCounterInfoItem.CounterType.DISKRD_NOW_C2, clsCounterInfoItem.CounterType.DISKRD_NOW_C3
                             ' ディスク全体の時間の場合(ReadTime)
@@ -531,7 +531,7 @@ Public Class frmMonitor
                                 counter = "% Disk Read Time"
                                 m_objDiskRdCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         Case clsCounterInfoItem.CounterType.DISKWR_NOW, clsCounterInfoItem.CounterType.TEXT_DISKWR_NOW
                             ' ディスク全体の時間の場合(WriteTime)
@@ -543,7 +543,7 @@ Public Class frmMonitor
                                 counter = "% Disk Write Time"
                                 m_objDiskWrCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.DISKWR_NOW_C1, clsCounterInfoItem.CounterType.DISKWR_NOW_C2, clsCounterInfoItem.CounterType.DISKWR_NOW_C3
                             ' ディスク全体の時間の場合(WriteTime)
@@ -555,34 +555,34 @@ Public Class frmMonitor
                                 counter = "% Disk Write Time"
                                 m_objDiskWrCounter = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         Case clsCounterInfoItem.CounterType.BATTERY_NOW, clsCounterInfoItem.CounterType.TEXT_BATTERY_NOW
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.BATTERY_NOW_C1, clsCounterInfoItem.CounterType.BATTERY_NOW_C2, clsCounterInfoItem.CounterType.BATTERY_NOW_C3
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 10.0
                         ' Two-digit year: 0–99, so the max is 99.
                         Case clsCounterInfoItem.CounterType.DATE_YEAR_YY
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 99.0
                         Case clsCounterInfoItem.CounterType.DATE_MONTH_MM
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 11.0
                         Case clsCounterInfoItem.CounterType.DATE_DAY_DD
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 30.0
                         Case clsCounterInfoItem.CounterType.DATE_WEEK
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 6.0
                         Case clsCounterInfoItem.CounterType.DATE_YEAR_C1, clsCounterInfoItem.CounterType.DATE_YEAR_C2, _
-                             clsCounterInfoItem.CounterType.DATE_MOTH_C1, clsCounterInfoItem.CounterType.DATE_MOTH_C2, _
+                             clsCounterInfoItem.CounterType.DATE_MONTH_C1, clsCounterInfoItem.CounterType.DATE_MONTH_C2, _
                              clsCounterInfoItem.CounterType.DATE_DAY_C1, clsCounterInfoItem.CounterType.DATE_DAY_C2
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 9.0
                         Case clsCounterInfoItem.CounterType.TIME_HOUR12
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             If m_objStyleInfo.CounterInfo(intCounter).ImageCount = 12 Then
                                 m_objCounterValue(intCounter).dblMaxValue = 11.0
                             Else
@@ -596,7 +596,7 @@ Public Class frmMonitor
                                 m_objCounterValue(intCounter).dblMaxValue = 12.0 - (1.0 / (dblImageCount - (dblImageCount / 12 * 11.0)))
                             End If
                         Case clsCounterInfoItem.CounterType.TIME_HOUR24
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             If m_objStyleInfo.CounterInfo(intCounter).ImageCount = 24 Then
                                 m_objCounterValue(intCounter).dblMaxValue = 23.0
                             Else
@@ -607,7 +607,7 @@ Public Class frmMonitor
                                 m_objCounterValue(intCounter).dblMaxValue = 24.0 - (1.0 / (dblImageCount - (dblImageCount / 24 * 23.0)))
                             End If
                         Case clsCounterInfoItem.CounterType.TIME_MINUTE, clsCounterInfoItem.CounterType.TIME_SECOND
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             If m_objStyleInfo.CounterInfo(intCounter).ImageCount = 60 Then
                                 m_objCounterValue(intCounter).dblMaxValue = 59.0
                             Else
@@ -620,7 +620,7 @@ Public Class frmMonitor
                         Case clsCounterInfoItem.CounterType.TIME_HOUR_C1, clsCounterInfoItem.CounterType.TIME_HOUR_C2, _
                              clsCounterInfoItem.CounterType.TIME_MINUTE_C1, clsCounterInfoItem.CounterType.TIME_MINUTE_C2, _
                              clsCounterInfoItem.CounterType.TIME_SECOND_C1, clsCounterInfoItem.CounterType.TIME_SECOND_C2
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             If m_objStyleInfo.CounterInfo(intCounter).ImageCount = 10 Then
                                 m_objCounterValue(intCounter).dblMaxValue = 9.0
                             Else
@@ -632,11 +632,11 @@ Public Class frmMonitor
                                 m_objCounterValue(intCounter).dblMaxValue = 10.0 - (1.0 / (dblImageCount - (dblImageCount / 10 * 9.0)))
                             End If
                         Case clsCounterInfoItem.CounterType.TEXT_FIXED, clsCounterInfoItem.CounterType.TEXT_DATE_YYYY, _
-                             clsCounterInfoItem.CounterType.TEXT_DAE_YY, clsCounterInfoItem.CounterType.TEXT_MONTH, clsCounterInfoItem.CounterType.TEXT_DAY, _
+                             clsCounterInfoItem.CounterType.TEXT_DATE_YY, clsCounterInfoItem.CounterType.TEXT_MONTH, clsCounterInfoItem.CounterType.TEXT_DAY, _
                              clsCounterInfoItem.CounterType.TEXT_WEEK, clsCounterInfoItem.CounterType.TEXT_AMPM, _
                              clsCounterInfoItem.CounterType.TEXT_HOUR12, clsCounterInfoItem.CounterType.TEXT_HOUR24, _
                              clsCounterInfoItem.CounterType.TEXT_MINUTE, clsCounterInfoItem.CounterType.TEXT_SECOND
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             ' -1 marks a text counter. Its value is passed raw to DrawText and
                             ' never divided by this max.
                             m_objCounterValue(intCounter).dblMaxValue = -1.0
@@ -649,13 +649,13 @@ Public Class frmMonitor
                             If IsNothing(m_objLan1Receive) Then
                                 machine = "."
                                 category = "Network Interface"
-                                ' The first entry of clsCommon.NetworkInstans selects the LAN1
+                                ' The first entry of clsCommon.NetworkInstances selects the LAN1
                                 ' adapter; LAN2 uses the second.
-                                instance = clsCommon.NetworkInstans(0)
+                                instance = clsCommon.NetworkInstances(0)
                                 counter = "Bytes Received/sec"
                                 m_objLan1Receive = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             ' 100 is the starting ceiling. The sampler replaces it every tick with
                             ' the 60-second peak, never going below 100.
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
@@ -668,11 +668,11 @@ Public Class frmMonitor
                             If IsNothing(m_objLan1Send) Then
                                 machine = "."
                                 category = "Network Interface"
-                                instance = clsCommon.NetworkInstans(0)
+                                instance = clsCommon.NetworkInstances(0)
                                 counter = "Bytes Sent/sec"
                                 m_objLan1Send = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.NETWK_LAN2_RCVVALUE, _
                              clsCounterInfoItem.CounterType.TEXT_LAN2_RCVVALUE, _
@@ -683,11 +683,11 @@ Public Class frmMonitor
                             If IsNothing(m_objLan2Receive) Then
                                 machine = "."
                                 category = "Network Interface"
-                                instance = clsCommon.NetworkInstans(1)
+                                instance = clsCommon.NetworkInstances(1)
                                 counter = "Bytes Received/sec"
                                 m_objLan2Receive = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                         Case clsCounterInfoItem.CounterType.NETWK_LAN2_SNDVALUE, _
                              clsCounterInfoItem.CounterType.TEXT_LAN2_SNDVALUE, _
@@ -698,33 +698,33 @@ Public Class frmMonitor
                             If IsNothing(m_objLan2Send) Then
                                 machine = "."
                                 category = "Network Interface"
-                                instance = clsCommon.NetworkInstans(1)
+                                instance = clsCommon.NetworkInstances(1)
                                 counter = "Bytes Sent/sec"
                                 m_objLan2Send = New PerformanceCounter(category, counter, instance, machine)
                             End If
-                            m_objCounterValue(intCounter).objPdhCouner = Nothing
+                            m_objCounterValue(intCounter).objPdhCounter = Nothing
                             m_objCounterValue(intCounter).dblMaxValue = 100.0
                     End Select
                 Else     ' フラグがOFFの場合
-                    m_objCounterValue(intCounter).objPdhCouner = Nothing
+                    m_objCounterValue(intCounter).objPdhCounter = Nothing
                 End If
                 ' 移動速度を設定する
                 Select Case m_objStyleInfo.CounterInfo(intCounter).DrwaSpeed
                     Case clsCounterInfoItem.DrawSpeedType.DIRECT
-                        m_objCounterValue(intCounter).dblMoveRenge = 100
+                        m_objCounterValue(intCounter).dblMoveRange = 100
                     Case clsCounterInfoItem.DrawSpeedType.SPEED1
-                        m_objCounterValue(intCounter).dblMoveRenge = 50 / m_objStyleInfo.FrameNumber
+                        m_objCounterValue(intCounter).dblMoveRange = 50 / m_objStyleInfo.FrameNumber
                     Case clsCounterInfoItem.DrawSpeedType.SPEED2
-                        m_objCounterValue(intCounter).dblMoveRenge = 30 / m_objStyleInfo.FrameNumber
+                        m_objCounterValue(intCounter).dblMoveRange = 30 / m_objStyleInfo.FrameNumber
                     Case clsCounterInfoItem.DrawSpeedType.SPEED3
-                        m_objCounterValue(intCounter).dblMoveRenge = 15 / m_objStyleInfo.FrameNumber
+                        m_objCounterValue(intCounter).dblMoveRange = 15 / m_objStyleInfo.FrameNumber
                     Case clsCounterInfoItem.DrawSpeedType.SPEED4
-                        m_objCounterValue(intCounter).dblMoveRenge = 7 / m_objStyleInfo.FrameNumber
+                        m_objCounterValue(intCounter).dblMoveRange = 7 / m_objStyleInfo.FrameNumber
                     Case clsCounterInfoItem.DrawSpeedType.SPEED5
-                        m_objCounterValue(intCounter).dblMoveRenge = 1 / m_objStyleInfo.FrameNumber
+                        m_objCounterValue(intCounter).dblMoveRange = 1 / m_objStyleInfo.FrameNumber
                 End Select
                 ' カウンタ描画イメージのID比率を設定
-                m_objCounterValue(intCounter).dblImageIdRenge = (m_objStyleInfo.CounterInfo(intCounter).ImageCount - 1) / 100
+                m_objCounterValue(intCounter).dblImageIdRange = (m_objStyleInfo.CounterInfo(intCounter).ImageCount - 1) / 100
             Next
         Catch ex As Exception
             clsLogWriter.WriteExceptionLog(New System.ApplicationException(clsCommon.GetMessage("[JSL_E014L02]カウンター作成処理失敗"), ex))
@@ -757,8 +757,8 @@ Public Class frmMonitor
             Dim dblLan2Send As Double
             Dim dblRcv1Count As Double
             Dim dblRcv2Count As Double
-            Dim dblLan1Recive As Double
-            Dim dblLan2Recive As Double
+            Dim dblLan1Receive As Double
+            Dim dblLan2Receive As Double
 
             ' Every shared reading starts at -1, meaning "not read yet this tick". Each
             ' PerformanceCounter is therefore asked for NextValue at most once per tick, however
@@ -777,8 +777,8 @@ Public Class frmMonitor
             dblLan2Send = -1
             dblRcv1Count = -1
             dblRcv2Count = -1
-            dblLan1Recive = -1
-            dblLan2Recive = -1
+            dblLan1Receive = -1
+            dblLan2Receive = -1
 
             ' 現状取得分まで現状の値をセット
             For intCounter As Integer = 0 To m_objStyleInfo.CounterInfo.Count - 1
@@ -803,8 +803,8 @@ Public Class frmMonitor
                             ' カウンタ値取得
                             ' A user counter without a counter path has no counter object and
                             ' keeps 0 in its history.
-                            If IsNothing(m_objCounterValue(intCounter).objPdhCouner) = False Then
-                                m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = m_objCounterValue(intCounter).objPdhCouner.NextValue
+                            If IsNothing(m_objCounterValue(intCounter).objPdhCounter) = False Then
+                                m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = m_objCounterValue(intCounter).objPdhCounter.NextValue
                             End If
                             ' ユーザーのカウンタの更新の場合カウンタの設定を使用する
                             Select Case m_objStyleInfo.CounterInfo(intCounter).UserCounterMaxValueFlag
@@ -963,7 +963,7 @@ Public Class frmMonitor
                             With Now
                                 dblCounterValue = .Year
                             End With
-                        Case clsCounterInfoItem.CounterType.TEXT_DAE_YY
+                        Case clsCounterInfoItem.CounterType.TEXT_DATE_YY
                             ' 日付 年(YY)の場合
                             With Now
                                 dblCounterValue = .Year Mod 100
@@ -1010,19 +1010,19 @@ Public Class frmMonitor
                             End With
                         Case clsCounterInfoItem.CounterType.TEXT_LAN1_RCVVALUE
                             ' LANNo1受信データ
-                            If dblLan1Recive < 0.0 Then
+                            If dblLan1Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan1Recive = m_objLan1Receive.NextValue()
+                                dblLan1Receive = m_objLan1Receive.NextValue()
                             End If
-                            dblCounterValue = dblLan1Recive
+                            dblCounterValue = dblLan1Receive
                             m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblCounterValue + 0.9
                         Case clsCounterInfoItem.CounterType.TEXT_LAN1_RCVAVE
                             ' LANNo1受信データ
-                            If dblLan1Recive < 0.0 Then
+                            If dblLan1Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan1Recive = m_objLan1Receive.NextValue()
+                                dblLan1Receive = m_objLan1Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Receive
                             Dim dblSum As Double
                             dblSum = 0.0
                             For intCount As Integer = 0 To 59
@@ -1031,11 +1031,11 @@ Public Class frmMonitor
                             dblCounterValue = dblSum / 60.0
                         Case clsCounterInfoItem.CounterType.TEXT_LAN1_RCVMAX
                             ' LANNo1受信データ
-                            If dblLan1Recive < 0.0 Then
+                            If dblLan1Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan1Recive = m_objLan1Receive.NextValue()
+                                dblLan1Receive = m_objLan1Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Receive
                             ' The peak of the last 60 seconds is taken once per tick and reused by
                             ' every LAN1-receive gauge. It is read from the history of the first
                             ' gauge that reaches this point.
@@ -1087,19 +1087,19 @@ Public Class frmMonitor
                             dblCounterValue = dblSnd1Count
                         Case clsCounterInfoItem.CounterType.TEXT_LAN2_RCVVALUE
                             ' LANNo2受信データ
-                            If dblLan2Recive < 0.0 Then
+                            If dblLan2Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan2Recive = m_objLan2Receive.NextValue()
+                                dblLan2Receive = m_objLan2Receive.NextValue()
                             End If
-                            dblCounterValue = dblLan2Recive
+                            dblCounterValue = dblLan2Receive
                             m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblCounterValue + 0.9
                         Case clsCounterInfoItem.CounterType.TEXT_LAN2_RCVAVE
                             ' LANNo2受信データ
-                            If dblLan2Recive < 0.0 Then
+                            If dblLan2Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan2Recive = m_objLan2Receive.NextValue()
+                                dblLan2Receive = m_objLan2Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Receive
                             Dim dblSum As Double
                             dblSum = 0.0
                             For intCount As Integer = 0 To 59
@@ -1108,11 +1108,11 @@ Public Class frmMonitor
                             dblCounterValue = dblSum / 60.0
                         Case clsCounterInfoItem.CounterType.TEXT_LAN2_RCVMAX
                             ' LANNo2受信データ
-                            If dblLan2Recive < 0.0 Then
+                            If dblLan2Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan2Recive = m_objLan2Receive.NextValue()
+                                dblLan2Receive = m_objLan2Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Receive
                             If dblRcv2Count < 0 Then
                                 ' MAX値計測していない場合
                                 For intCount As Integer = 0 To 59
@@ -1200,7 +1200,7 @@ Public Class frmMonitor
                                 dblCounterValue = .Year + 0.9
                             End With
                             blnDispBit = True
-                        Case clsCounterInfoItem.CounterType.DATE_MOTH_C1, clsCounterInfoItem.CounterType.DATE_MOTH_C2
+                        Case clsCounterInfoItem.CounterType.DATE_MONTH_C1, clsCounterInfoItem.CounterType.DATE_MONTH_C2
                             ' 日付 月の場合
                             With Now
                                 dblCounterValue = .Month + 0.9
@@ -1257,11 +1257,11 @@ Public Class frmMonitor
                             m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblCounterValue + 0.9
                         Case clsCounterInfoItem.CounterType.NETWK_LAN1_RCVVALUE
                             ' LANNo1受信データ
-                            If dblLan1Recive < 0.0 Then
+                            If dblLan1Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan1Recive = m_objLan1Receive.NextValue()
+                                dblLan1Receive = m_objLan1Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Receive
                             If dblRcv1Count < 0 Then
                                 ' MAX値計測していない場合
                                 For intCount As Integer = 0 To 59
@@ -1270,7 +1270,7 @@ Public Class frmMonitor
                                     End If
                                 Next
                             End If
-                            dblCounterValue = dblLan1Recive
+                            dblCounterValue = dblLan1Receive
                             ' 100 B/s is the lowest ceiling, so an idle link does not make tiny
                             ' traffic fill the gauge. Example: peak 40 and current 40 give a
                             ' ceiling of 100 and a share of 40.
@@ -1278,11 +1278,11 @@ Public Class frmMonitor
                             blnDispBit = True
                         Case clsCounterInfoItem.CounterType.NETWK_LAN1_RCVAVE
                             ' LANNo1受信データ
-                            If dblLan1Recive < 0.0 Then
+                            If dblLan1Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan1Recive = m_objLan1Receive.NextValue()
+                                dblLan1Receive = m_objLan1Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan1Receive
                             If dblRcv1Count < 0 Then
                                 ' MAX値計測していない場合
                                 For intCount As Integer = 0 To 59
@@ -1342,11 +1342,11 @@ Public Class frmMonitor
                             blnDispBit = True
                         Case clsCounterInfoItem.CounterType.NETWK_LAN2_RCVVALUE
                             ' LANNo2受信データ
-                            If dblLan2Recive < 0.0 Then
+                            If dblLan2Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan2Recive = m_objLan2Receive.NextValue()
+                                dblLan2Receive = m_objLan2Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Receive
                             If dblRcv2Count < 0 Then
                                 ' MAX値計測していない場合
                                 For intCount As Integer = 0 To 59
@@ -1355,16 +1355,16 @@ Public Class frmMonitor
                                     End If
                                 Next
                             End If
-                            dblCounterValue = dblLan2Recive
+                            dblCounterValue = dblLan2Receive
                             m_objCounterValue(intCounter).dblMaxValue = IIf(dblRcv2Count < 100, 100, dblRcv2Count)
                             blnDispBit = True
                         Case clsCounterInfoItem.CounterType.NETWK_LAN2_RCVAVE
                             ' LANNo2受信データ
-                            If dblLan2Recive < 0.0 Then
+                            If dblLan2Receive < 0.0 Then
                                 ' 計測していない場合
-                                dblLan2Recive = m_objLan2Receive.NextValue()
+                                dblLan2Receive = m_objLan2Receive.NextValue()
                             End If
-                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Recive
+                            m_objCounterValue(intCounter).dblCounterValue(m_intSecond) = dblLan2Receive
                             If dblRcv2Count < 0 Then
                                 ' MAX値計測していない場合
                                 For intCount As Integer = 0 To 59
@@ -1547,14 +1547,14 @@ Public Class frmMonitor
                             m_objCounterValue(intCounter).dblDisplayValue = m_objCounterValue(intCounter).dblCurrentValue
                         ElseIf m_objCounterValue(intCounter).dblDisplayValue > m_objCounterValue(intCounter).dblCurrentValue Then
                             ' 速度選択が直接じゃない場合(減算の場合)
-                            m_objCounterValue(intCounter).dblDisplayValue -= m_objCounterValue(intCounter).dblMoveRenge
+                            m_objCounterValue(intCounter).dblDisplayValue -= m_objCounterValue(intCounter).dblMoveRange
                             ' 下限を下回った場合はクリップ
                             If m_objCounterValue(intCounter).dblDisplayValue < 0.0 Then
                                 m_objCounterValue(intCounter).dblDisplayValue = 0
                             End If
                         Else
                             ' 速度選択が直接じゃない場合(加算の場合)
-                            m_objCounterValue(intCounter).dblDisplayValue += m_objCounterValue(intCounter).dblMoveRenge
+                            m_objCounterValue(intCounter).dblDisplayValue += m_objCounterValue(intCounter).dblMoveRange
                             ' 上限を上回った場合はクリップ
                             If m_objCounterValue(intCounter).dblDisplayValue > m_objCounterValue(intCounter).dblCurrentValue Then
                                 m_objCounterValue(intCounter).dblDisplayValue = m_objCounterValue(intCounter).dblCurrentValue
@@ -1581,7 +1581,7 @@ Public Class frmMonitor
                             Dim intImgID As Integer
                             ' Frame index from the animated value. Example: display 45.5 with 11
                             ' images (0.1) gives frame 4.
-                            intImgID = Fix(m_objCounterValue(intCounter).dblDisplayValue * m_objCounterValue(intCounter).dblImageIdRenge)
+                            intImgID = Fix(m_objCounterValue(intCounter).dblDisplayValue * m_objCounterValue(intCounter).dblImageIdRange)
                             ' With ZeroSuppress off, frame 0 is recorded and drawn as index -1
                             ' instead.
                             If Not m_objStyleInfo.CounterInfo(intCounter).ZeroSuppress And intImgID = 0 Then
@@ -1725,7 +1725,7 @@ Public Class frmMonitor
                                 strText = Space(3 - strText.Length) & strText
                             End If
                         End If
-                    Case clsCounterInfoItem.CounterType.TEXT_DAE_YY, _
+                    Case clsCounterInfoItem.CounterType.TEXT_DATE_YY, _
                          clsCounterInfoItem.CounterType.TEXT_MONTH, _
                          clsCounterInfoItem.CounterType.TEXT_DAY, _
                          clsCounterInfoItem.CounterType.TEXT_HOUR12, _
@@ -2141,15 +2141,15 @@ Public Class frmMonitor
                 End If
 
                 ' 読み込んだメモリ上に書く
-                Dim objGpahics As Graphics
+                Dim objGraphics As Graphics
                 ' Base image and frame 0 of every counter, as at load, before sampling resumes.
-                objGpahics = Graphics.FromImage(m_bmpDraw)
-                m_objResource.DrawBaseBitmap(objGpahics, New Rectangle(0, 0, m_objStyleInfo.ImageSize.Width, m_objStyleInfo.ImageSize.Height))
+                objGraphics = Graphics.FromImage(m_bmpDraw)
+                m_objResource.DrawBaseBitmap(objGraphics, New Rectangle(0, 0, m_objStyleInfo.ImageSize.Width, m_objStyleInfo.ImageSize.Height))
                 For intCounter As Integer = m_objStyleInfo.CounterInfo.Count - 1 To 0 Step -1
-                    m_objResource.DrawBitmap(objGpahics, intCounter, 0, m_objStyleInfo.CounterInfo(intCounter).ClipBaseRect.Location)
+                    m_objResource.DrawBitmap(objGraphics, intCounter, 0, m_objStyleInfo.CounterInfo(intCounter).ClipBaseRect.Location)
                 Next
-                objGpahics.Dispose()
-                objGpahics = Nothing
+                objGraphics.Dispose()
+                objGraphics = Nothing
 
                 ' カウンタを作成
                 CreateCounter()
@@ -2159,7 +2159,7 @@ Public Class frmMonitor
                 tmrDraw.Enabled = True        ' 画面更新タイマー起動
 
                 ' 設定が変更された場合のみ
-                If dlgSetting.ChageFlag Then
+                If dlgSetting.ChangeFlag Then
                     Using objFileMng As New clsFileManager
                         objFileMng.SaveStyleFile(m_strStyleFileName, m_objStyleInfo, m_objResource)
                     End Using

@@ -4,7 +4,7 @@ Imports BriviRen
 
 Namespace CyroTor
 ''' <summary>
-''' Properties are copied into the controls on Load and back only on OK. ChageFlag is true if any
+''' Properties are copied into the controls on Load and back only on OK. ChangeFlag is true if any
 ''' edited value differs or an icon was chosen.
 ''' </summary>
 Public Class dlgProperty
@@ -116,7 +116,7 @@ Public Class dlgProperty
 	''' <summary>
 	''' 変更フラグＰｒｏｐｅｒｔｙ
 	''' </summary>
-	Public ReadOnly Property ChageFlag() As Boolean
+	Public ReadOnly Property ChangeFlag() As Boolean
 		Get
 			Return Me.m_blnChangeFlag
 		End Get
@@ -315,7 +315,7 @@ Public Class dlgProperty
 	''' Cancelボタン押下処理
 	''' </summary>
 	Private Sub Cancel_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Cancel_Button.Click
-		' Closes without SetData, so the properties and ChageFlag keep their values from Load.
+		' Closes without SetData, so the properties and ChangeFlag keep their values from Load.
 		Me.DialogResult = DialogResult.Cancel		'ダイアログ閉じる
         Me.Close()
     End Sub

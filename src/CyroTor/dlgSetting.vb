@@ -18,7 +18,7 @@ Public Class dlgSetting
 #End Region
 
 #Region "プロパティ定義"
-    Public ReadOnly Property ChageFlag() As Boolean
+    Public ReadOnly Property ChangeFlag() As Boolean
         Get
             Return Me.m_blnChangeFlag
         End Get

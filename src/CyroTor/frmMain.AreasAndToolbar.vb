@@ -88,18 +88,18 @@ Partial Public Class frmMain
                         Dim dlg As New dlgCounter
                         ' The dialog is handed the whole counter list plus the index, so it can
                         ' move between counters. The list it returns is written back only on OK.
-                        dlg.CounerList = m_objProject.StyleInfo.CounterInfo
+                        dlg.CounterList = m_objProject.StyleInfo.CounterInfo
                         dlg.SelectIndex = intSelectIndex
                         dlg.MonitorMode = False
 
                         'カウンタダイアログの表示
                         If dlg.ShowDialog() = DialogResult.OK Then
                             'カウント情報を反映する
-                            m_objProject.StyleInfo.CounterInfo = dlg.CounerList
+                            m_objProject.StyleInfo.CounterInfo = dlg.CounterList
 
                             ' The list and image areas are rebuilt only when the dialog reports a
                             ' change, so OK without edits leaves the change flag untouched.
-                            If dlg.ChageFlag = True Then
+                            If dlg.ChangeFlag = True Then
                                 '変更フラグを設定
                                 m_blnChangeFlag = True
 
@@ -387,7 +387,7 @@ Partial Public Class frmMain
                     strFormat = "XXX"
 
                     '2桁の数値または文字列
-                Case clsCounterInfoItem.CounterType.TEXT_DAE_YY, _
+                Case clsCounterInfoItem.CounterType.TEXT_DATE_YY, _
                      clsCounterInfoItem.CounterType.TEXT_MONTH, _
                      clsCounterInfoItem.CounterType.TEXT_DAY, _
                      clsCounterInfoItem.CounterType.TEXT_HOUR12, _
@@ -445,10 +445,10 @@ Partial Public Class frmMain
     ''' </summary>
     ''' <param name="objPointItem">範囲選択情報</param>
     Public Sub SetProjectForImgSelectArea(ByVal objPointItem As clsPointItem)
-        Dim blnChageFlag As Boolean '範囲が変更されたか (True:範囲が変更された、False:範囲は変更されていない)
+        Dim blnChangeFlag As Boolean '範囲が変更されたか (True:範囲が変更された、False:範囲は変更されていない)
         Dim blnAreaChangeFlag As Boolean 'ソースエリアの範囲形が変更されたか (True:範囲の形が変更された、False:範囲の形は変更されていない)
 
-        blnChageFlag = False
+        blnChangeFlag = False
         blnAreaChangeFlag = False
 
         Try
@@ -460,20 +460,20 @@ Partial Public Class frmMain
                 '対象範囲が変更されているか確認
                 If objCounterInfo.ClipBasePoints.Count <> objPointItem.Points.Count Then
                     ' A different point count always counts as a change.
-                    blnChageFlag = True
+                    blnChangeFlag = True
                 Else
                     ' Points are compared in order, so the same points in a new order also count
                     ' as a change.
                     For intCnt As Integer = 0 To (objPointItem.Points.Count - 1)
                         If objCounterInfo.ClipBasePoints(intCnt).Equals(objPointItem.Points(intCnt)) <> True Then
-                            blnChageFlag = True
+                            blnChangeFlag = True
                             Exit For
                         End If
                     Next
                 End If
 
                 'イメージ範囲が変更されていればプロジェクトに設定
-                If blnChageFlag = True Then
+                If blnChangeFlag = True Then
                     ' A counter in group 0 draws from the base image, so its source area always
                     ' copies the base area.
                     If objCounterInfo.ImageGroupId = 0 Then
@@ -489,12 +489,12 @@ Partial Public Class frmMain
                             objCounterInfo.ClipSourceRect = objPointItem.SelectAreaBound
                             objCounterInfo.ClipSourcePoints = objPointItem.Points
                         Else
-                            Dim rectSorceBound As Rectangle
+                            Dim rectSourceBound As Rectangle
 
-                            ' rectSorceBound holds the bound of the new base points. Each shape is
+                            ' rectSourceBound holds the bound of the new base points. Each shape is
                             ' compared relative to its own top-left corner, so moving the base
                             ' area alone leaves the source area where it is.
-                            rectSorceBound = objPointItem.SelectAreaBound
+                            rectSourceBound = objPointItem.SelectAreaBound
 
                             ' A different point count always counts as a change of shape.
                             If objPointItem.Points.Count <> objCounterInfo.ClipSourcePoints.Count Then
@@ -506,8 +506,8 @@ Partial Public Class frmMain
                                     Dim ptSource As Point
 
                                     '相対位置の点を作成
-                                    ptBase = New Point(objPointItem.Points(intCnt).X - rectSorceBound.Left, _
-                                                                objPointItem.Points(intCnt).Y - rectSorceBound.Top)
+                                    ptBase = New Point(objPointItem.Points(intCnt).X - rectSourceBound.Left, _
+                                                                objPointItem.Points(intCnt).Y - rectSourceBound.Top)
                                     ' New base points (12,20),(52,20) with bound left 12, top 20
                                     ' give (0,0),(40,0). Source points (100,200),(140,200) with
                                     ' source rect left 100, top 200 also give (0,0),(40,0). The
@@ -571,7 +571,7 @@ Partial Public Class frmMain
                 If objPointItem.SelectAreaBound.Equals(objCounterInfo.ClipSourceRect) <> True Then
                     ' Only a change of the bounding rectangle sets the change flag here. The
                     ' points are stored either way.
-                    blnChageFlag = True
+                    blnChangeFlag = True
                 End If
 
                 objCounterInfo.ClipSourceRect = objPointItem.SelectAreaBound
@@ -580,7 +580,7 @@ Partial Public Class frmMain
             End If
 
             '変更フラグを設定
-            If blnChageFlag = True Then
+            If blnChangeFlag = True Then
                 ' The flag is only ever set here, never cleared, so an earlier unsaved change is
                 ' kept.
                 m_blnChangeFlag = True
@@ -746,7 +746,7 @@ Partial Public Class frmMain
                 m_objProject.StyleInfo.TaskTrayIcon = objDlg.TaskTrayIcon
 
                 'データ変更フラグの設定
-                If objDlg.ChageFlag Then m_blnChangeFlag = True
+                If objDlg.ChangeFlag Then m_blnChangeFlag = True
             End If
 
         Catch ex As Exception
@@ -775,7 +775,7 @@ Partial Public Class frmMain
         ' check fails, Finally still resets the cursor.
         Try
             '選択中のイメージグループにプロジェクトデータを設定
-            SetProjectForImgeGroup(m_intSelectImgGrIndex)
+            SetProjectForImageGroup(m_intSelectImgGrIndex)
             '再描画要のカウンタがある場合は再描画する
             SetProjectForCounterOverlap()
 
@@ -808,29 +808,29 @@ Partial Public Class frmMain
             Next
 
             'リソースの取り込み
-            Dim objMontior As clsMonitorResource = New clsMonitorResource(m_objProject.StyleInfo, m_objProject.ImageGroup)
+            Dim objResource As clsMonitorResource = New clsMonitorResource(m_objProject.StyleInfo, m_objProject.ImageGroup)
 
             'カーソルを元に戻す
             Me.Cursor = Cursors.Default
 
             'フォーム作成・実行
-            Dim from As frmMonitor = New frmMonitor
+            Dim frmTest As frmMonitor = New frmMonitor
 
             'プロパティ設定
-            from.StyleInfo = m_objProject.StyleInfo
+            frmTest.StyleInfo = m_objProject.StyleInfo
             ' The test window shares the live StyleInfo object rather than a copy.
-            from.Resource = objMontior
-            from.TestMode = True
+            frmTest.Resource = objResource
+            frmTest.TestMode = True
 
             '背景クリア設定反映
-            from.DrawBeforeClear = m_objSettings.DrawBeforeClear
+            frmTest.DrawBeforeClear = m_objSettings.DrawBeforeClear
 
             ' ShowDialog blocks until the test window closes. A form shown this way is hidden
             ' rather than disposed, so it is disposed explicitly.
-            from.ShowDialog()
+            frmTest.ShowDialog()
 
-            from.Dispose()
-            from = Nothing
+            frmTest.Dispose()
+            frmTest = Nothing
 
         Catch ex As Exception
             WriteExceptionLog(New ApplicationException(GetMessage("[JSS_E012L38]「テスト」ボタンクリックイベント処理失敗"), ex))

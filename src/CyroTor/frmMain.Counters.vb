@@ -278,15 +278,15 @@ Partial Public Class frmMain
             ' The dialog receives the whole list plus a position, and its list replaces the
             ' project's only on OK.
             Dim objDialog As New dlgCounter
-            objDialog.CounerList = m_objProject.StyleInfo.CounterInfo
+            objDialog.CounterList = m_objProject.StyleInfo.CounterInfo
             objDialog.SelectIndex = intSelectIndex
             objDialog.MonitorMode = False
             If objDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 'カウンタデータ取得
-                m_objProject.StyleInfo.CounterInfo = objDialog.CounerList
+                m_objProject.StyleInfo.CounterInfo = objDialog.CounterList
                 ' Redraw, area check and the change flag happen only when the dialog reports a
                 ' change, so an unchanged OK leaves the project clean.
-                If objDialog.ChageFlag Then
+                If objDialog.ChangeFlag Then
                     'プロジェクトデータ変更フラグ
                     m_blnChangeFlag = True
                     'カウンタ選択範囲チェック
@@ -616,13 +616,13 @@ Partial Public Class frmMain
             End If
 
             Dim objDialog As New dlgCounter
-            objDialog.CounerList = m_objProject.StyleInfo.CounterInfo
+            objDialog.CounterList = m_objProject.StyleInfo.CounterInfo
             objDialog.SelectIndex = intIndex
             objDialog.MonitorMode = False
             If objDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 'カウンタデータ取得
-                m_objProject.StyleInfo.CounterInfo = objDialog.CounerList
-                If objDialog.ChageFlag Then
+                m_objProject.StyleInfo.CounterInfo = objDialog.CounterList
+                If objDialog.ChangeFlag Then
                     '選択カウンタ再描画
                     DrawCounterList(intIndex)
                     'カウンタ選択範囲チェック

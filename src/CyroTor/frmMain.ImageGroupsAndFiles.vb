@@ -40,7 +40,7 @@ Partial Public Class frmMain
                 'インデックスの振り直し
                 '------------------------------------------------
                 For ii As Integer = 0 To lstImage.Items.Count - 1
-                    ' The item text is its position, and SetProjectForImgeGroup takes each image
+                    ' The item text is its position, and SetProjectForImageGroup takes each image
                     ' ID from the list position. Renumbering keeps the shown number equal to the
                     ' stored ID.
                     lstImage.Items(ii).Text = CStr(ii)
@@ -65,7 +65,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' プロジェクト情報(指定のイメージグループ)設定処理
     ''' </summary>
-    Public Sub SetProjectForImgeGroup(ByVal intGroupIndex As Integer)
+    Public Sub SetProjectForImageGroup(ByVal intGroupIndex As Integer)
         ' The list view is the working copy of the shown group, so that group's image list is
         ' rebuilt from it in list order. Column 1 holds the name and column 2 the file path.
         Try
@@ -104,7 +104,7 @@ Partial Public Class frmMain
             If (m_blnProjectLoad) Then Return
 
             'イメージグループ情報をプロジェクトに設定
-            SetProjectForImgeGroup(m_intSelectImgGrIndex)
+            SetProjectForImageGroup(m_intSelectImgGrIndex)
             ' Group 0 also decides the edit mode the point buttons fall back to.
             m_intSelectGrId = cboImgGroup.SelectedIndex
             'イメージ選択範囲をクリア
@@ -144,7 +144,7 @@ Partial Public Class frmMain
                 m_objProject.ImageGroup.Add(New clsImageGropuItem(strGrName))
                 ' Saves the shown group's images before the list view is redrawn for the new
                 ' group.
-                SetProjectForImgeGroup(m_intSelectImgGrIndex)
+                SetProjectForImageGroup(m_intSelectImgGrIndex)
 
                 '----------------------------------------
                 'コンボボックスに登録
@@ -520,7 +520,7 @@ Partial Public Class frmMain
         Try
             ' Copies the shown group out of the list view first; images edited since the last
             ' group switch are otherwise not written.
-            SetProjectForImgeGroup(m_intSelectImgGrIndex)
+            SetProjectForImageGroup(m_intSelectImgGrIndex)
             Me.Cursor = Cursors.WaitCursor
             Using objFileMng As New clsFileManager
                 objFileMng.SaveProjectFile(strFileName, m_objProject)
@@ -667,7 +667,7 @@ Partial Public Class frmMain
             '------------------------------------------
             'プロジェクト情報確定設定
             '------------------------------------------
-            SetProjectForImgeGroup(m_intSelectImgGrIndex)
+            SetProjectForImageGroup(m_intSelectImgGrIndex)
             '----------------------------------
             'カウンタオーバーラップ設定
             '----------------------------------

@@ -176,7 +176,7 @@ Partial Public Class frmMain
 
             dlgSetting.Settings = m_objSettings
             ' Settings are written to disk only when the dialog returns OK and reports a change.
-            If dlgSetting.ShowDialog = Windows.Forms.DialogResult.OK AndAlso dlgSetting.ChageFlag Then
+            If dlgSetting.ShowDialog = Windows.Forms.DialogResult.OK AndAlso dlgSetting.ChangeFlag Then
                 '設定値を取得
                 m_objSettings = dlgSetting.Settings
                 'ファイルの出力
