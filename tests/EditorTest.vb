@@ -164,6 +164,7 @@ Public Class EditorTest
             Raise(frm.lstCounter, "OnKeyDown", New KeyEventArgs(Keys.Delete))
         End Using
         Assert.Equal(1, frm.lstCounter.Items.Count)
+        Assert.Equal(1, frm.ctlImage.SelectPoints.Count)
         frm.lstCounter.Items(0).Selected = True
         Using New ModalAnswer(DialogResult.Yes)
             frm.btnCntDel.PerformClick()

@@ -77,6 +77,9 @@ Partial Public Class frmMain
                             lstCounter.Items(intSelectIndex).Selected = True
                         End If
 
+                        'イメージ上の選択領域を削除
+                        SetImgSelectArea(-1)
+
                         '変更フラグを設定
                         m_blnChangeFlag = True
 
